@@ -1,0 +1,12 @@
+Module geometrics
+
+
+    ''' <summary>
+    ''' Shows a new form modally; returns only after the user closes it.
+    ''' </summary>
+    Sub GetGeometrics()
+        Dim newForm As New geoMain
+        newForm.ShowDialog()
+    End Sub
+
+End Module
