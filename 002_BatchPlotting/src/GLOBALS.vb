@@ -28,5 +28,5 @@ Module Globals
     Friend expandable As Boolean = False
     Friend physical As String = ""
     Friend fileCount As Integer = 0
-    Friend fileType As Dravarel.MGDS.StartFileType = Dravarel.MGDS.StartFileType.Window
+    Friend fileType As Dravarel.MGDS.StartFileType = Dravarel.MGDS.StartFileType.WND
 End Module

@@ -119,9 +119,7 @@ namespace CadevmgrLib60 {
 			m_ConnectionPointContainer = (IConnectionPointContainer)obj;
 		}
 		public void Dispose() {
-			Finalize();
-			// The finalizer is suppressed after cleanup has run here, so the collector does not
-			// run it a second time.
+			// No finalizer backs this class, so there is no teardown to run here.
 			System.GC.SuppressFinalize(this);
 		}
 	}

@@ -2977,9 +2977,7 @@ namespace CadevmgrLib60
 
         public void Dispose()
         {
-            this.Finalize();
-            // Suppresses finalization after the call above has done the teardown, so the finalizer
-            // does not repeat it.
+            // No finalizer backs this class, so there is no teardown to run here.
             GC.SuppressFinalize(this);
         }
 

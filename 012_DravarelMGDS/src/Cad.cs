@@ -85,15 +85,6 @@ public partial class Cad {
      [DllImport("mgdslink10.dll", EntryPoint="CadPrincipalWndNameW" )]
          static extern int  CadPrincipalWndNameW([MarshalAs(UnmanagedType.LPWStr)] string windowName);
 
-     [DllImport("mgdslink10.dll", EntryPoint="CadWndNextWF" )]
-         static extern int  CadWndNextWF([MarshalAs(UnmanagedType.LPWStr)] System.Text.StringBuilder wndname_sb,
-                        int wndname_max);
-
-     [DllImport("mgdslink10.dll", EntryPoint="CadWndScanStartWF" )]
-         static extern int  CadWndScanStartWF([MarshalAs(UnmanagedType.LPWStr)] string wildName,
-                        [MarshalAs(UnmanagedType.LPWStr)] System.Text.StringBuilder wndname_sb,
-                        int wndname_max);
-
 
     Cad() {
     }
@@ -141,10 +132,10 @@ public partial class Cad {
         // zero errors the array is empty and is still passed to the exception.
         int[] errtypes = new int[2*nErrors];
         if (nErrors > 0) {
-            // The array is pinned so the engine can write into it; it is sized for nErrors
-            // entries, so the count passed must match the count just read.
+            // The array is pinned so the engine can write into it; its max counts ints, two per
+            // error, so it is the array's whole length.
             fixed (int *p = errtypes) {
-                MCad.CadGetErrorsOccurred(p, nErrors);
+                MCad.CadGetErrorsOccurred(p, errtypes.Length);
             }
         }
         

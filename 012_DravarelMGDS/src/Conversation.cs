@@ -54,11 +54,11 @@ namespace Dravarel.MGDS
             {
                 // Start and check for acknowledgement or timeout error.
                 Conv.Ret ret = (Conv.Ret)MCad.CadConvStartEx(sessionID, Conv.Ref.RefCount, timeout);
-                // Only None and Timeout count as failure, with None reporting code 222 and Timeout
+                // Only Fail and Timeout count as failure, with Fail reporting code 222 and Timeout
                 // code 223. _started is set only when no exception is thrown, so a failed start
                 // leaves the object able to retry.
-                if (ret == Conv.Ret.None || ret == Conv.Ret.Timeout)
-                    Cad.ApiErrorException("Conversation.Start", ret == Conv.Ret.None ? 222 : 223);
+                if (ret == Conv.Ret.Fail || ret == Conv.Ret.Timeout)
+                    Cad.ApiErrorException("Conversation.Start", ret == Conv.Ret.Fail ? 222 : 223);
                 _started = true;
             }
         }

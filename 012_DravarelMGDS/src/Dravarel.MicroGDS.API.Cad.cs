@@ -1,7 +1,7 @@
 using System;
 using System.Text;
 using M = Dravarel.MGDS;
-using MCad = Dravarel.MGDS.NativeMethods;
+using MCad = Dravarel.MGDS.MCad;
 namespace Dravarel.MGDS
 {
     public partial class Cad

@@ -381,6 +381,7 @@ namespace Dravarel.MGDS {
 
 	[Serializable]
 	public enum PhStat {	
+		PHSERROR 				= 0,
 		Editable 				= 1,
 		Hittable 				= 2,
 		Visible 				= 3,

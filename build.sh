@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds every part (and the stand-ins); `bash build.sh test` then runs all tests under Mono.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build Dravarel.sln
+if [ "${1:-}" = test ]; then
+  MONO_IOMAP=all xvfb-run -a dotnet test Dravarel.sln --no-build
+fi
