@@ -69,6 +69,7 @@ Public Class Form1
         If lst_objects.Items.Count > 0 Then
             lst_objects.Items.Clear()
         End If
+        lst_layers.Items.Clear()
         Dim cnv As Conversation = New Conversation
         Try
             cnv.Start()
@@ -194,7 +195,7 @@ here:
             xmlFnd = Cad.ObjectNext()
             objlink = Cad.GetCurObjLink()
             If CancelScanRequested Then
-                objlink = 0
+                xmlFnd = False
             End If
         Loop
     End Function

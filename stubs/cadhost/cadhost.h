@@ -1,0 +1,85 @@
+// Stand-in for the CAD host program (not the host itself): the in-memory model that the
+// stand-in libraries' sources share. See stubs/cadhost/README for the file formats.
+#pragma once
+#include <cstdint>
+#include <map>
+#include <string>
+#include <vector>
+
+#define API extern "C" __attribute__((visibility("default")))
+
+struct Vec { double x, y, z; };
+struct Pt { Vec p; double bulge; };
+
+struct Prim {
+    int link = 0;
+    std::string type = "LINE", style = "SOLID", text;
+    int colour = 1;
+    std::vector<Pt> pts;
+};
+
+struct Obj {
+    int link = 0;
+    std::string name, mnem;
+    Vec hook{0, 0, 0};
+    std::vector<std::pair<std::string, std::string>> attrs;
+    std::vector<Prim> prims;
+};
+
+struct Layer {
+    int link = 0;
+    std::string name, label, type = "DRAWING";
+    bool temp = false, owned = false;
+    std::vector<Obj> objs;
+};
+
+struct Phase {
+    int num = 0, layer = 0, status = 1, pen = 1;  // status: PhStat 1 Editable .. 4 Invisible
+    std::string lstyle, cstyle, inc;
+};
+
+struct Window {
+    std::string name;
+    std::vector<Phase> phases;
+};
+
+struct Model {
+    std::vector<std::pair<std::string, std::string>> settings;  // "set" lines, in order
+    std::map<std::string, std::string> attrstyles;
+    std::vector<Window> windows;
+    std::vector<Layer> layers;
+    int curWnd = 0, curPhase = 0;          // index of the set window; current phase number
+    int curLay = -1, curObj = -1, curPri = -1;  // current links, -1 none
+    std::string editObj, editLine = "ALL", editText = "ALL", editMaterial = "ALL";
+    std::vector<std::pair<int, int>> objScan;   // (layer, object) links left to visit
+    std::vector<int> priScan;                   // primitive links left to visit
+    int selectMode = 1;                         // SelectionMode: object 1, primitive 2
+    std::vector<std::string> input;             // CADHOST_INPUT lines not yet used
+    int conversations = 0;
+};
+
+extern Model M;
+
+// Errors: every entry point that fails records one and returns its failure value.
+int fail(int code, const std::string &text, int ret = 0);
+// Out-strings: UTF-8 (max characters, room for max+1 bytes) and UTF-16 (2-byte units).
+int putb(char *buf, int max, const std::string &s);
+int putw(uint16_t *buf, int max, const std::string &s);
+std::string fromw(const uint16_t *w);
+
+std::string setting(const std::string &key, const std::string &dflt = "");
+void setSetting(const std::string &key, const std::string &value);
+std::string nextInput();  // the user's next answer; Escape once the lines run out
+
+Window *setWindow();
+Phase *phaseByNum(int num);
+Layer *layerByLink(int link);
+Obj *objByLink(Layer *lay, int link);
+Layer *curLayer();
+Obj *curObject();
+Prim *curPrim();
+bool globMatch(const std::string &pat, const std::string &name);
+
+void loadDrawing(const std::string &path);
+void saveDrawing(const std::string &path);
+int phaseStatusFromName(const std::string &s);
