@@ -201,7 +201,9 @@ Public Class Form2
             MGDS.Cad.GetPlotSettings(plotOrient, plotLength, plotWidth, plotQuality, plotColour)
             ' Overwrites the colour flag that GetPlotSettings just returned. Because the
             ' parameters are ByRef, the caller's variables change.
-            MGDS.Cad.GetPrinterSetup("colour", plotColour)
+            Dim colour As String = ""
+            MGDS.Cad.GetPrinterSetup("colour", colour)
+            plotColour = (colour = "colour")
 
 
             Dim printName As String = ""
