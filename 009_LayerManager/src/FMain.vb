@@ -43,15 +43,16 @@ Public Class FMain
             row = OpenFileDialog1.ShowDialog
             If row = DialogResult.Cancel Then Exit Sub
             OpenProject = OpenFileDialog1.FileName
+            ' Walks to the last "\" or "/", so cpj_dir keeps its trailing "\". "C:\P\x.cpj" gives
+            ' "C:\P\".
+            i = InStr(1, Replace(OpenFileDialog1.FileName, "/", "\"), "\")
+            Do While i <> 0
+                cpj_dir = Mid(OpenFileDialog1.FileName, 1, i)
+                i = InStr(i + 1, Replace(OpenFileDialog1.FileName, "/", "\"), "\")
+            Loop
             ' Any path containing "cpj", not only the extension, is read as a project file.
             If (InStr(LCase(OpenFileDialog1.FileName), "cpj") > 0) Then
-                ' Walks to the last "\", so cpj_dir keeps its trailing "\". "C:\P\x.cpj" gives
-                ' "C:\P\".
-                i = InStr(1, LCase(OpenFileDialog1.FileName), "\")
-                Do While i <> 0
-                    cpj_dir = Mid(OpenFileDialog1.FileName, 1, i)
-                    i = InStr(i + 1, LCase(OpenFileDialog1.FileName), "\")
-                Loop
+                projectDB = ""
                 Dim objStreamReader As StreamReader
                 objStreamReader = New StreamReader(OpenProject)
                 Do
@@ -80,10 +81,10 @@ Public Class FMain
                 MsgBox("Failed to open project", MsgBoxStyle.OkOnly, "Layer Manager")
                 Exit Sub
             End If
-            i = InStr(1, LCase(projectDB), "\")
+            i = InStr(1, Replace(projectDB, "/", "\"), "\")
             Do While i <> 0
                 cpd_dir = Mid(projectDB, 1, i)
-                i = InStr(i + 1, LCase(projectDB), "\")
+                i = InStr(i + 1, Replace(projectDB, "/", "\"), "\")
             Loop
             StatusBarPanel1.Text = "Status: Scanning for layers. Please wait."
             BuildLayerList()
