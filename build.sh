@@ -5,6 +5,7 @@ cd "$(dirname "$0")"
 make -C stubs/cadhost
 dotnet build Dravarel.sln
 if [ "${1:-}" = test ]; then
+  PATH="$PWD/stubs/regedit:$PATH" \
   LD_LIBRARY_PATH="$PWD/stubs/cadhost/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all \
     xvfb-run -a dotnet test Dravarel.sln --no-build
 fi

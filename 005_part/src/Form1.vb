@@ -179,7 +179,7 @@ Public Class Form1
 			If rtn = MsgBoxResult.Yes Then
 				oConv.Start()
 				If oConv.Started Then
-					Cad.Exit(Save.AutomaticDarksave, Save.AutomaticDarksave)
+					Cad.Exit(Save.RequestSave, Save.RequestSave)
 				End If
 			Else
 				rtn = MsgBox("When you close MicroGDS you will need to do so" & vbCrLf & "without saving the settings." & vbCrLf & "Otherwise the new registry settings may be overwritten.", MsgBoxStyle.Exclamation, Nothing)
@@ -632,7 +632,7 @@ Public Class Form1
 			Dim key, k As String
 			For Each k In ProductKey.GetSubKeyNames()
 				key = k.ToString
-				If InStr(1, key, "MicroGDS") Then
+				If InStr(1, key, "MicroGDS", CompareMethod.Text) Then
 					Combo1.Items.Add(key)
 				End If
 			Next
@@ -675,7 +675,7 @@ Public Class Form1
 			For i = 0 To Combo1.Items.Count - 1
 				Combo1.SelectedIndex = i
 				sKey = RTrim(Combo1.SelectedItem.ToString)
-				If RTrim(Combo1.SelectedItem.ToString) = sActiveProduct Then
+				If LCase(RTrim(Combo1.SelectedItem.ToString)) = LCase(sActiveProduct) Then
 					StatusBarPanel1.Text = "Status: Active product is " & sActiveProduct
 					Exit For
 				End If

@@ -656,13 +656,13 @@ Module mExportPrefs
         Dim logs As StreamWriter = File.AppendText(logFile)
         Try
             ac.Start()
-            ' Only the first nudge read is guarded. On a batch parse macro command conflict, a MAN
-            ' file is created and the read is tried once more. Any other ApiException here is
+            ' Only the first nudge read is guarded. When it needs a document, a MAN file is
+            ' created and the read is tried once more. Any other ApiException here is
             ' swallowed, and the Move By values keep what they held before.
             Try
                 Cad.GetPrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
             Catch ex As Dravarel.MGDS.ApiException
-                If ex.ErrorOccurred(Dravarel.MGDS.AppErrorType.BatchParse, Dravarel.MGDS.AppError.ParseMacroCommandConflict) Then
+                If ex.ErrorOccurred(Dravarel.MGDS.AppErrorType.MGDS, Dravarel.MGDS.AppError.RequiresDocument) Then
                     Cad.CreateMANFile()
                     batchCreated = True
                     Cad.GetPrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
@@ -677,7 +677,7 @@ Module mExportPrefs
             ' The close runs only when this method created the MAN file above; the file is closed
             ' without saving.
             If batchCreated Then
-                Cad.CloseFile(Dravarel.MGDS.Save.NoSave)
+                Cad.CloseFile(Dravarel.MGDS.Save.DoNotSave)
                 batchCreated = False
             End If
 
@@ -825,28 +825,28 @@ Module mExportPrefs
                 WindowStatus = 0
             End If
             prefs.WriteLine("Dialog," & WindowStatus)
-            If optw And OptWindow.Toolbars Then
+            If optw And OptWindow.ToolBar Then
                 WindowStatus = 1
             Else
                 WindowStatus = 0
             End If
             prefs.WriteLine("Toolbars," & WindowStatus)
 
-            If optw And OptWindow.ViewParameters Then
+            If optw And OptWindow.ViewParam Then
                 WindowStatus = 1
             Else
                 WindowStatus = 0
             End If
             prefs.WriteLine("View Parameters," & WindowStatus)
 
-            If optw And OptWindow.Navigator Then
+            If optw And OptWindow.Navigate Then
                 WindowStatus = 1
             Else
                 WindowStatus = 0
             End If
             prefs.WriteLine("Navigator," & WindowStatus)
 
-            If optw And OptWindow.Organiser Then
+            If optw And OptWindow.Organizer Then
                 WindowStatus = 1
             Else
                 WindowStatus = 0

@@ -985,12 +985,12 @@ Friend Module mImportPrefs
 			oConv.Start()
 			
 			Try
-				' If the session rejects the object type for this call, a MAN file is created and
-				' the call is retried. Any other ApiException from this call is ignored, and the
+				' If this call needs a document, a MAN file is created and the call is
+				' retried. Any other ApiException from this call is ignored, and the
 				' remaining nudge settings are still applied.
 				Cad.PrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
 			Catch oErr As ApiException
-				If oErr.ErrorOccurred(AppErrorType.ApiError, AppError.NudgeParamObjectType) Then
+				If oErr.ErrorOccurred(AppErrorType.MGDS, AppError.RequiresDocument) Then
 					Cad.CreateMANFile()
 					blnOpenedFile = True
 					Cad.PrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
@@ -1002,10 +1002,10 @@ Friend Module mImportPrefs
 			Cad.PrefNudgeSwing(PrefNudgeSwing1, PrefNudgeSwing2)
 			Cad.PrefNudgeZoom(PrefNudgeZoom1, PrefNudgeZoom2)
 			
-			' The MAN file created above is closed with Save.Yes only after all the nudge settings
-			' have been applied.
+			' The MAN file created above is closed with Save.RequestSave only after all the nudge
+			' settings have been applied.
 			If blnOpenedFile Then
-				Cad.CloseFile(Save.Yes)
+				Cad.CloseFile(Save.RequestSave)
 				blnOpenedFile = False
 			End If
 			
@@ -1191,16 +1191,15 @@ Friend Module mImportPrefs
 						Input(1, sTemp)
 						Input(1, lValues(lInd))
 					Next lInd
-					' For example, values 1,1,0,0,0,1,0 give optStatus + optMessages +
-					' optMenuicons.
-					vStatus = OptWindow.optNone
-					If lValues(1) = 1 Then vStatus = OptWindow.optStatus
-					If lValues(2) = 1 Then vStatus = vStatus + OptWindow.optMessages
-					If lValues(3) = 1 Then vStatus = vStatus + OptWindow.optDimension
-					If lValues(4) = 1 Then vStatus = vStatus + OptWindow.optSketch
-					If lValues(5) = 1 Then vStatus = vStatus + OptWindow.optSplitWindows
-					If lValues(6) = 1 Then vStatus = vStatus + OptWindow.optMenuicons
-					If lValues(7) = 1 Then vStatus = vStatus + OptWindow.optMessagesTab
+					' For example, values 1,1,0,0,0,1,0 give Query + Dialog + Organizer.
+					vStatus = 0
+					If lValues(1) = 1 Then vStatus = OptWindow.Query
+					If lValues(2) = 1 Then vStatus = vStatus + OptWindow.Dialog
+					If lValues(3) = 1 Then vStatus = vStatus + OptWindow.ToolBar
+					If lValues(4) = 1 Then vStatus = vStatus + OptWindow.ViewParam
+					If lValues(5) = 1 Then vStatus = vStatus + OptWindow.Navigate
+					If lValues(6) = 1 Then vStatus = vStatus + OptWindow.Organizer
+					If lValues(7) = 1 Then vStatus = vStatus + OptWindow.MiniWindowEditor
 					Exit While
 				End If
 			End While

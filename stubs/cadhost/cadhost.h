@@ -56,6 +56,8 @@ struct Model {
     int selectMode = 1;                         // SelectionMode: object 1, primitive 2
     std::vector<std::string> input;             // CADHOST_INPUT lines not yet used
     int conversations = 0;
+    std::vector<std::pair<std::string, std::string>> prefs;  // preferences (prefs.cpp)
+    size_t templateScan = 0;                    // next entry for GetPrefNextTemplate
 };
 
 extern Model M;
@@ -81,5 +83,6 @@ Prim *curPrim();
 bool globMatch(const std::string &pat, const std::string &name);
 
 void loadDrawing(const std::string &path);
+void loadPrefs();  // the defaults, then CADHOST_PREFS
 void saveDrawing(const std::string &path);
 int phaseStatusFromName(const std::string &s);

@@ -274,6 +274,7 @@ API int CadhostReset() {
     CadClearErrors();
     if (const char *d = getenv("CADHOST_DRAWING")) loadDrawing(d);
     if (const char *i = getenv("CADHOST_INPUT")) readInput(i);
+    loadPrefs();
     return 1;
 }
 

@@ -3,10 +3,11 @@
 #include "cadhost.h"
 
 #include <cstdio>
+#include <cstdlib>
 
 API int CadConvStartEx(int session, int refMode, int timeout) {
     (void)refMode; (void)timeout;
-    if (session != 0 && session != 1) return 0;  // Conv.Ret.Fail: no such session
+    if ((session != 0 && session != 1) || setting("sessions", "1") == "0") return 0;  // Conv.Ret.Fail: no such session
     return ++M.conversations == 1 ? 1 : 2;       // OK, then RefCount
 }
 
@@ -16,7 +17,7 @@ API int CadConvStop() {
     return 1;
 }
 
-API int CadGetSessionCount() { return 1; }
+API int CadGetSessionCount() { return atoi(setting("sessions", "1").c_str()); }
 
 API int CadGetSessionIDs(int *ids, int max) {
     if (max < 1) return 0;

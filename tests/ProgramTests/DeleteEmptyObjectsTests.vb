@@ -22,8 +22,8 @@ Public Class DeleteEmptyObjectsTests
         "layer 3 Notes" & vbLf &
         "object 31 Hidden empty" & vbLf
 
-    Private Shared Function StartForm() As Form1
-        Dim form As New Form1
+    Private Shared Function StartForm() As Delete_Empty_Objects.Form1
+        Dim form As New Delete_Empty_Objects.Form1
         form.Show()
         Return form
     End Function
