@@ -293,7 +293,7 @@ Public Class Form1
 				Console.WriteLine(nextLine)
 				If Mid(nextLine, 1, 1) = "[" Then
 					objNewFile.WriteLine(nextLine)
-				ElseIf Mid(nextLine, 1, 4) = "NAME" Then
+				ElseIf Mid(nextLine, 2, 4) = "NAME" Then
 					objNewFile.WriteLine(nextLine)
 					Do Until Strings.Right(nextLine, 1) <> "\" 'continuation line found
 						nextLine = objFile.ReadLine
@@ -391,18 +391,18 @@ Public Class Form1
 			If Mid(nextLine, 1, 1) = "[" Then
 				' Only section headers are examined. The scan stops at the first one naming the
 				' selected product/version, and the file is then imported unchanged.
-				If InStr(49, nextLine, Combo1.Text, CompareMethod.Text) Then 'correct section
+				If InStr(47, nextLine, Combo1.Text, CompareMethod.Text) Then 'correct section
 					Exit Do
 				End If
-				' Header lines share the 48-character prefix
-				' "[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\", so position 49 starts the
+				' Header lines share the 46-character prefix
+				' "[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\", so position 47 starts the
 				' product key. Product is the text up to the next backslash, e.g. "MicroGDS Pro
 				' 8.0" from "...\MicroGDS\MicroGDS Pro 8.0\Toolbar1]".
-				i = InStr(49, nextLine, "\", CompareMethod.Text)
-				Product = Mid(nextLine, 49, i - 49)
+				i = InStr(47, nextLine, "\", CompareMethod.Text)
+				Product = Mid(nextLine, 47, i - 47)
 				' Shared settings are keyed by version alone, so a header for the selected version
 				' needs no rewriting either.
-				If Mid(nextLine, 49) = sVersion & "\SharedSettings]" Then
+				If Mid(nextLine, 47) = sVersion & "\SharedSettings]" Then
 					Exit Do
 				End If
 				' ignoreDiff and modifyFile outlive this call, so answers given for one file are
@@ -439,16 +439,16 @@ Public Class Form1
 							nextLine = objFile.ReadLine()
 							istr = nextLine
 							If Mid(istr, 1, 1) = "[" Then
-								i = InStr(49, istr, "\", CompareMethod.Text)
-								Product = Mid(istr, 1, 48)
+								i = InStr(47, istr, "\", CompareMethod.Text)
+								Product = Mid(istr, 1, 46)
 								KeyPath = Mid(istr, i)
 								' For toolbars the product segment is replaced by the whole combo
 								' text, e.g. "MicroGDS Pro 8.0\Toolbar1]" becomes "MicroGDS Pro
 								' 10.0\en\TB\Toolbar1]" when version 9 or later is selected. A
 								' Settings header collapses onto the en\TB key itself.
 								If InStr(1, sInFile, "Toolbars.reg") > 0 Then
-									i = InStr(49, istr, "\", CompareMethod.Text)
-									Product = Mid(istr, 1, 48)
+									i = InStr(47, istr, "\", CompareMethod.Text)
+									Product = Mid(istr, 1, 46)
 									KeyPath = Mid(istr, i)
 									If sVersion < 9 Then
 										istr = Product & Combo1.Text & KeyPath
@@ -463,8 +463,8 @@ Public Class Form1
 									' replaces the segment, e.g.
 									' "...\MicroGDS\8.0\SharedSettings]" becomes
 									' "...\MicroGDS\10.0\SharedSettings]".
-									i = InStr(49, nextLine, "\", CompareMethod.Text)
-									Product = Mid(nextLine, 1, 48)
+									i = InStr(47, nextLine, "\", CompareMethod.Text)
+									Product = Mid(nextLine, 1, 46)
 									KeyPath = Mid(nextLine, i)
 									istr = Product & sVersion & KeyPath
 								End If

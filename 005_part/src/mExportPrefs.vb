@@ -579,6 +579,10 @@ Module mExportPrefs
             prefs.WriteLine("Undershoot," & PrefDimUndershoot)
             prefs.WriteLine("Overshoot," & PrefDimOvershoot)
             prefs.WriteLine("Use International Thousands Separator," & PrefDimThousands)
+            If CInt(sActiveVersion) > 8 Then
+                prefs.WriteLine("Dim Arc Length Charstyle," & PrefDimArcLenCstyle)
+                prefs.WriteLine("Dim Arc Length Linestyle," & PrefDimArcLenLstyle)
+            End If
 
             prefs.Flush()
             prefs.Close()

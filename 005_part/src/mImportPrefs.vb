@@ -111,10 +111,8 @@ Friend Module mImportPrefs
 			oLogWrite.Flush()
 			oLogWrite.Close()
 			
-			' The colour layout changes above 7.2, while the other sections change above 8. A file
-			' at exactly 8.0 therefore uses the colour layout with alpha but none of the extra
-			' fields guarded by "> 8".
-			If verNumber > 7.2 Then
+			' Above version 8 the colours carry alpha, as the export writes them.
+			If verNumber > 8 Then
 				ReadColours8()
 				oLogWrite = System.IO.File.AppendText(LogFile)
 				oLogWrite.WriteLine("Imported Version 8 Colours")
@@ -388,8 +386,8 @@ Friend Module mImportPrefs
 			Cad.PrefBlankManFile(PrefBlankManFile)
 			Cad.PrefDXFLineTypeFile(PrefDXFLineTypeFile)
 			Cad.PrefDXFTextStyleFile(PrefDXFTextStyleFile)
-			Cad.GetStyleMapName(PrefStyleMapName)
-			Cad.GetEntityMapName(PrefEntityMapName)
+			Cad.Pref("StyleMapName=" & Chr(34) & PrefStyleMapName & Chr(34), "")
+			Cad.Pref("EntityMapName=" & Chr(34) & PrefEntityMapName & Chr(34), "")
 			
 			' The extra location settings go through Cad.Pref as KEY="path" strings, with the path
 			' wrapped in double quotes.
@@ -582,11 +580,11 @@ Friend Module mImportPrefs
 					
 					If verNumber > 8 Then
 						Input(1, sTemp)
-						Input(1, CStr(PrefCreateAssemblies))
+						Input(1, PrefCreateAssemblies)
 						Input(1, sTemp)
-						Input(1, CStr(PrefDimIntelText))
+						Input(1, PrefDimIntelText)
 						Input(1, sTemp)
-						Input(1, CStr(PrefDXFHandles))
+						Input(1, PrefDXFHandles)
 					End If
 					Exit While
 				End If
@@ -627,7 +625,7 @@ Friend Module mImportPrefs
 	End Sub
 	
 	''' <summary>
-	''' Colour layout up to version 7.2: 256 entries, numbered 1 to 256, each with a label followed
+	''' Colour layout up to version 8: 256 entries, numbered 1 to 256, each with a label followed
 	''' by red, green and blue. Background and selection colour indices come after the entries.
 	''' </summary>
 	Public Sub ReadColours()
@@ -687,7 +685,7 @@ Friend Module mImportPrefs
 	End Sub
 	
 	''' <summary>
-	''' Colour layout above version 7.2: each of the 256 entries carries red, green, blue and alpha.
+	''' Colour layout above version 8: each of the 256 entries carries red, green, blue and alpha.
 	''' </summary>
 	Public Sub ReadColours8()
 		
@@ -1108,10 +1106,10 @@ Friend Module mImportPrefs
 					
 					Dim lCtrlN As Integer
 					lCtrlN = 1
-					' Only one control row is read unless sVersion is above 9, in which case rows
-					' up to 45 are read. The file must hold that many rows, otherwise Input
+					' Only one control row is read unless the file's version is above 9, in which
+					' case rows up to 45 are read. The file must hold that many rows, otherwise Input
 					' reaches EOF and the outer Catch ends the section.
-					If CInt(sVersion) > 9 Then
+					If verNumber > 9 Then
 						lCtrlN = 45
 					End If
 					For lInd = MenuControl_StandardView To lCtrlN

@@ -7,6 +7,38 @@ Public Class EnvironmentCopyTests
     Private Const Host10 As String = "set title MicroGDS Pro 10.0 - Site" & vbLf & "set version 10.0" & vbLf & "window Site" & vbLf
     Private Const Products As String = "Software\Dravarel\MicroGDS\"
 
+    ' A host whose every preference differs from the stand-in's defaults.
+    Private Const SitePrefs As String =
+        "Backup=3" & vbLf & "CheckOnOpen=0" & vbLf & "DynamicPointerPos=0" & vbLf & "FloatingPromptBar=1" & vbLf &
+        "Greeking=9" & vbLf & "MeasureDialogues=0" & vbLf & "OpenAs=1" & vbLf & "ShowTextFormulas=1" & vbLf &
+        "ShowZeroInches=0" & vbLf & "StarAttrib=1" & vbLf & "RightBtn=84" & vbLf & "ShowSnapErrors=0" & vbLf &
+        "SnapHiddenLine=1" & vbLf & "SnapsAsWords=1" & vbLf & "Guides=1.5/2/0;0/45/0" & vbLf &
+        "GuideStyle=4,2,7,10,20,30,40" & vbLf & "SnapCycle=3" & vbLf & "OptWindowStatus=417" & vbLf &
+        "CVFFiles=/site/cvf" & vbLf & "TextDir=/site/text" & vbLf & "MenuCfg=/site/menu.cfg" & vbLf &
+        "Templates=/site/templates" & vbLf & "BlankManFile=/site/blank.man" & vbLf & "DXFLineTypeFile=/site/lines" & vbLf &
+        "DXFTextStyleFile=/site/text.sty" & vbLf & "StyleMapName=/site/styles.map" & vbLf &
+        "EntityMapName=/site/entities.map" & vbLf & "ANGLESFILE=/site/angles" & vbLf & "PAPERSIZES=/site/papers" & vbLf &
+        "SCALESFILE=/site/scales" & vbLf & "DTD=/site/host.dtd" & vbLf &
+        "DefLayName=Site plan" & vbLf & "DefObjName=Kerb" & vbLf & "LayAssistApplic=0" & vbLf &
+        "LayAssistCfg=/site/layers.cfg" & vbLf & "ObjAssistApplic=1" & vbLf & "ObjAssistCfg=/site/objects.cfg" & vbLf &
+        "LayNamesUnique=1" & vbLf & "BmpDibEditor=/bin/bmp" & vbLf & "EpixEditor=/bin/epix" & vbLf &
+        "JpegEditor=/bin/jpeg" & vbLf & "RasterCache=64" & vbLf & "RasterOpt1=1" & vbLf & "RasterOpt2=1" & vbLf &
+        "TiffEditor=/bin/tiff" & vbLf & "BIFFormat=2" & vbLf & "BIFRetainItems=1" & vbLf & "DXFBinary=1" & vbLf &
+        "DXFExplode=K*" & vbLf & "DXFPlaces=3" & vbLf & "DXFVersion=5" & vbLf & "PLOHatchSpacing=2.5" & vbLf &
+        "PLOPens=4" & vbLf & "PLOSize=594,420" & vbLf & "CreateAssemblies=1" & vbLf & "DimIntelligentText=1" & vbLf &
+        "DXFHandles=1" & vbLf & "BackgroundColour=12" & vbLf & "SelectionColour=9" & vbLf &
+        "DimAngleCstyle=AC" & vbLf & "DimAngleLstyle=AL" & vbLf & "DimArcLenCstyle=RC" & vbLf & "DimArcLenLstyle=RL" & vbLf &
+        "DimChainCstyle=CC" & vbLf & "DimChainLstyle=CL" & vbLf & "DimDatumCstyle=DC" & vbLf & "DimDatumLstyle=DL" & vbLf &
+        "DimDistCstyle=SC" & vbLf & "DimDistLstyle=SL" & vbLf & "DimRadiusCstyle=UC" & vbLf & "DimRadiusLstyle=UL" & vbLf &
+        "DimRunCstyle=NC" & vbLf & "DimRunLstyle=NL" & vbLf & "DimFixedLeaders=1" & vbLf & "DimObjScale=1" & vbLf &
+        "DimOvershoot=0.5" & vbLf & "DimUndershoot=0.25" & vbLf & "DimThousands=1" & vbLf &
+        "ProjectDefault=/site/project" & vbLf & "NudgeMoveBy=2,20" & vbLf & "NudgeMoveMode=1" & vbLf &
+        "NudgeSwing=15,90" & vbLf & "NudgeMovePercent=5,25" & vbLf & "NudgeZoom=1.25,4" & vbLf &
+        "ImagesDir=/site/images" & vbLf & "RenderConversion=1" & vbLf & "RenderImageSize=3,0,800,600" & vbLf &
+        "RenderQuality=9" & vbLf & "RenderOrientation=1" & vbLf & "ViewCOrient=1" & vbLf &
+        "Colour1=1,2,3,4" & vbLf & "Colour256=250,251,252,253" & vbLf & "ViewControl1=15" & vbLf & "ViewControl45=0" & vbLf &
+        "Template:Site A=/site/a.man" & vbLf & "Template:Site B=/site/b.man" & vbLf
+
     Private Shared ReadOnly PrefsFile As String = Path.Combine(Path.GetTempPath(), "cadhost-tests", "prefs.txt")
 
     ''' <summary>The host's registry entries, imported afresh through the regedit stand-in.</summary>
@@ -90,6 +122,58 @@ Public Class EnvironmentCopyTests
             Assert.False(form.ChkPrefs.Enabled)
             Assert.False(form.ChkPrefs.Checked)
             Assert.Equal("Status: No active session", Status(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreferencesExportedThenImportedIntoAnotherHostGiveBackEverySection()
+        SeedRegistry()
+        Dim first As String
+        Using form = Start(Host10 & "set angleunits GRADS" & vbLf & "set angleplaces 4" & vbLf, SitePrefs)
+            Run(form, True, True, False, False)
+            first = Beside("SetupWS.inf")
+        End Using
+        Assert.Equal({"""NAME1""=""Walls""", """NAME2""=""Doors""", "REGEDIT4", "[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\10.0\SharedSettings]"},
+                     Beside("Setname.reg").Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(l) l, StringComparer.Ordinal))
+        Using names = Registry.CurrentUser.OpenSubKey(Products & "10.0\SharedSettings", True)
+            names.SetValue("NAME1", "Changed")
+            names.DeleteValue("NAME2")
+        End Using
+
+        Using form = Start(Host10, "Template:Old=/old.man")
+            ' The chosen 9.0 asks once about the 10.0 set names, but the file's 10.0 rules the rows read.
+            Choose(form, "microgds pro 9.0")
+            Run(form, False, True, False, False, DialogResult.Yes)
+            Assert.Equal({"Yes No", "Yes No", "OK"}, Host.DialogTexts)
+            Assert.Equal("9", Saved("Greeking"))
+            Assert.Equal("RC", Saved("DimArcLenCstyle"))
+            Assert.Equal("/site/a.man", Saved("Template:Site A"))
+            Assert.DoesNotContain(File.ReadAllLines(PrefsFile), Function(l) l.StartsWith("Template:Old"))
+            Choose(form, "microgds pro 10.0")
+            Run(form, True, True, False, False)
+            Assert.Equal(first, Beside("SetupWS.inf"))
+        End Using
+        Using names = Registry.CurrentUser.OpenSubKey(Products & "10.0\SharedSettings")
+            Assert.Equal("Walls", names.GetValue("NAME1"))
+            Assert.Equal("Doors", names.GetValue("NAME2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFileFromAnotherProductIsImportedOnlyWhenAllowedAndInItsVersionsLayout()
+        SeedRegistry()
+        Using form = Start(Host10.Replace("Pro 10.0", "Plus 8.0").Replace("10.0", "8.0"), "Greeking=3" & vbLf & "Colour2=9,8,7,6" & vbLf)
+            Choose(form, "microgds pro 10.0")
+            Run(form, True, True, False, False)
+        End Using
+        Assert.StartsWith("[MicroGDS Plus 8.0]", Beside("SetupWS.inf"))
+
+        Using form = Start(Host10, "")
+            Run(form, False, True, False, False, DialogResult.No)
+            Assert.Equal("5", Saved("Greeking"))
+            Run(form, False, True, False, False, DialogResult.Yes)
+            Assert.Equal("3", Saved("Greeking"))
+            Assert.Equal("9,8,7,255", Saved("Colour2"))
         End Using
     End Sub
 End Class
