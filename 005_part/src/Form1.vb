@@ -118,15 +118,15 @@ Public Class Form1
 				' taken first. The name must start with en, and the en\TB key is then exported.
 				For Each subN In subKey.GetSubKeyNames()
 					subName = subN.ToString
-					If InStr(1, subName, "Toolbar") Then
+					If InStr(1, subName, "Toolbar", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\" & subName, TempReg)
-					ElseIf InStr(1, subName, "UserBarIDs") Then
+					ElseIf InStr(1, subName, "UserBarIDs", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\UserBarIDs", TempReg)
-					ElseIf InStr(1, subName, "ButtonInfo") Then
+					ElseIf InStr(1, subName, "ButtonInfo", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\ButtonInfo", TempReg)
-					ElseIf InStr(1, subName, "FlyoutIDs") Then
+					ElseIf InStr(1, subName, "FlyoutIDs", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\FlyoutIDs", TempReg)
-					ElseIf InStr(1, subName, "Settings") Then
+					ElseIf InStr(1, subName, "Settings", CompareMethod.Text) Then
 						Call ExportButtonSize("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\Settings", TempReg)
 					ElseIf InStr(1, subName, "en") = 1 Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\en\TB", TempReg)
@@ -488,7 +488,7 @@ Public Class Form1
 								' hex:46 value there gets the same bytes appended for version 8
 								' and passes through unchanged for later versions, where the block
 								' below handles it.
-								If InStr(1, istr, "FlyoutIDs") > 0 Then
+								If InStr(1, istr, "FlyoutIDs", CompareMethod.Text) > 0 Then
 									objFileOut.WriteLine(istr)
 									nextLine = objFile.ReadLine()
 									If InStr(1, nextLine, "hex:46") > 0 Then
@@ -595,13 +595,13 @@ Public Class Form1
 				Dim sName, s As String
 				For Each s In objReg.GetSubKeyNames()
 					sName = s.ToString
-					If InStr(1, sName, "Toolbar") Then
+					If InStr(1, sName, "Toolbar", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "UserBarIDs") Then
+					ElseIf InStr(1, sName, "UserBarIDs", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "ButtonInfo") Then
+					ElseIf InStr(1, sName, "ButtonInfo", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "FlyoutIDs") Then
+					ElseIf InStr(1, sName, "FlyoutIDs", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
 					End If
 				Next

@@ -176,4 +176,50 @@ Public Class EnvironmentCopyTests
             Assert.Equal("9,8,7,255", Saved("Colour2"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ToolbarsExportedThenImportedReplaceTheToolbarsThenTheHostIsClosed()
+        SeedRegistry()
+        Using form = Start(Host10, "")
+            Run(form, True, False, True, False)
+            Assert.Contains("""ToolbarButtonSize""=dword:00000001", Beside("Toolbars.reg"))
+            Assert.DoesNotContain("WindowLayout", Beside("Toolbars.reg"))
+            Using bars = Registry.CurrentUser.OpenSubKey(Products & "MicroGDS Pro 10.0\en\TB", True)
+                bars.DeleteSubKey("Toolbar2")
+                bars.CreateSubKey("Toolbar3").Close()
+            End Using
+            SetValue("MicroGDS Pro 10.0\en\TB\Toolbar1", "Name", "Changed")
+            SetValue("MicroGDS Pro 10.0\Settings", "ToolbarButtonSize", 2)
+
+            Run(form, False, False, True, False, DialogResult.Yes)
+            Assert.Equal({"Yes No"}, Host.DialogTexts)
+            Assert.Equal(0, Cad.GetSessionCount())
+        End Using
+        Using bars = Registry.CurrentUser.OpenSubKey(Products & "MicroGDS Pro 10.0\en\TB")
+            Assert.Equal({"buttoninfo", "flyoutids", "toolbar1", "toolbar2", "userbarids"}, bars.GetSubKeyNames().OrderBy(Function(s) s))
+        End Using
+        Assert.Equal("Standard", Value("MicroGDS Pro 10.0\en\TB\Toolbar1", "Name"))
+        Assert.Equal(30, DirectCast(Value("MicroGDS Pro 10.0\en\TB\Toolbar1", "Buttons"), Byte()).Length)
+        Assert.Equal(1, Value("MicroGDS Pro 10.0\Settings", "ToolbarButtonSize"))
+    End Sub
+
+    <Fact>
+    Public Sub ShortcutsComeBackAndGoIntoAnotherVersionThroughARewrittenCopy()
+        SeedRegistry()
+        Using form = Start(Host10, "")
+            Run(form, True, False, False, True)
+            Assert.DoesNotContain("NAME1", Beside("Shortcut.reg"))
+            SetValue("10.0\SharedSettings", "AccelTable", New Byte() {1})
+            Run(form, False, False, False, True)
+            Assert.Equal({"Yes No", "OK"}, Host.DialogTexts)
+            Assert.Equal(16, DirectCast(Value("10.0\SharedSettings", "AccelTable"), Byte()).Length)
+            Choose(form, "microgds pro 9.0")
+            Run(form, False, False, False, True, DialogResult.No, DialogResult.Yes)
+        End Using
+        Assert.Contains("[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\9.0\SharedSettings]", Beside("Copy of Shortcut.reg"))
+        Using keys = Registry.CurrentUser.OpenSubKey(Products & "9.0\SharedSettings")
+            Assert.Equal({"AccelTable"}, keys.GetValueNames())
+            Assert.Equal(16, DirectCast(keys.GetValue("AccelTable"), Byte()).Length)
+        End Using
+    End Sub
 End Class
