@@ -111,10 +111,8 @@ Friend Module mImportPrefs
 			oLogWrite.Flush()
 			oLogWrite.Close()
 			
-			' The colour layout changes above 7.2, while the other sections change above 8. A file
-			' at exactly 8.0 therefore uses the colour layout with alpha but none of the extra
-			' fields guarded by "> 8".
-			If verNumber > 7.2 Then
+			' Above version 8 the colours carry alpha, as the export writes them.
+			If verNumber > 8 Then
 				ReadColours8()
 				oLogWrite = System.IO.File.AppendText(LogFile)
 				oLogWrite.WriteLine("Imported Version 8 Colours")
@@ -388,8 +386,8 @@ Friend Module mImportPrefs
 			Cad.PrefBlankManFile(PrefBlankManFile)
 			Cad.PrefDXFLineTypeFile(PrefDXFLineTypeFile)
 			Cad.PrefDXFTextStyleFile(PrefDXFTextStyleFile)
-			Cad.GetStyleMapName(PrefStyleMapName)
-			Cad.GetEntityMapName(PrefEntityMapName)
+			Cad.Pref("StyleMapName=" & Chr(34) & PrefStyleMapName & Chr(34), "")
+			Cad.Pref("EntityMapName=" & Chr(34) & PrefEntityMapName & Chr(34), "")
 			
 			' The extra location settings go through Cad.Pref as KEY="path" strings, with the path
 			' wrapped in double quotes.
@@ -582,11 +580,11 @@ Friend Module mImportPrefs
 					
 					If verNumber > 8 Then
 						Input(1, sTemp)
-						Input(1, CStr(PrefCreateAssemblies))
+						Input(1, PrefCreateAssemblies)
 						Input(1, sTemp)
-						Input(1, CStr(PrefDimIntelText))
+						Input(1, PrefDimIntelText)
 						Input(1, sTemp)
-						Input(1, CStr(PrefDXFHandles))
+						Input(1, PrefDXFHandles)
 					End If
 					Exit While
 				End If
@@ -627,7 +625,7 @@ Friend Module mImportPrefs
 	End Sub
 	
 	''' <summary>
-	''' Colour layout up to version 7.2: 256 entries, numbered 1 to 256, each with a label followed
+	''' Colour layout up to version 8: 256 entries, numbered 1 to 256, each with a label followed
 	''' by red, green and blue. Background and selection colour indices come after the entries.
 	''' </summary>
 	Public Sub ReadColours()
@@ -687,7 +685,7 @@ Friend Module mImportPrefs
 	End Sub
 	
 	''' <summary>
-	''' Colour layout above version 7.2: each of the 256 entries carries red, green, blue and alpha.
+	''' Colour layout above version 8: each of the 256 entries carries red, green, blue and alpha.
 	''' </summary>
 	Public Sub ReadColours8()
 		
@@ -985,12 +983,12 @@ Friend Module mImportPrefs
 			oConv.Start()
 			
 			Try
-				' If the session rejects the object type for this call, a MAN file is created and
-				' the call is retried. Any other ApiException from this call is ignored, and the
+				' If this call needs a document, a MAN file is created and the call is
+				' retried. Any other ApiException from this call is ignored, and the
 				' remaining nudge settings are still applied.
 				Cad.PrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
 			Catch oErr As ApiException
-				If oErr.ErrorOccurred(AppErrorType.ApiError, AppError.NudgeParamObjectType) Then
+				If oErr.ErrorOccurred(AppErrorType.MGDS, AppError.RequiresDocument) Then
 					Cad.CreateMANFile()
 					blnOpenedFile = True
 					Cad.PrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
@@ -1002,10 +1000,10 @@ Friend Module mImportPrefs
 			Cad.PrefNudgeSwing(PrefNudgeSwing1, PrefNudgeSwing2)
 			Cad.PrefNudgeZoom(PrefNudgeZoom1, PrefNudgeZoom2)
 			
-			' The MAN file created above is closed with Save.Yes only after all the nudge settings
-			' have been applied.
+			' The MAN file created above is closed with Save.RequestSave only after all the nudge
+			' settings have been applied.
 			If blnOpenedFile Then
-				Cad.CloseFile(Save.Yes)
+				Cad.CloseFile(Save.RequestSave)
 				blnOpenedFile = False
 			End If
 			
@@ -1108,10 +1106,10 @@ Friend Module mImportPrefs
 					
 					Dim lCtrlN As Integer
 					lCtrlN = 1
-					' Only one control row is read unless sVersion is above 9, in which case rows
-					' up to 45 are read. The file must hold that many rows, otherwise Input
+					' Only one control row is read unless the file's version is above 9, in which
+					' case rows up to 45 are read. The file must hold that many rows, otherwise Input
 					' reaches EOF and the outer Catch ends the section.
-					If CInt(sVersion) > 9 Then
+					If verNumber > 9 Then
 						lCtrlN = 45
 					End If
 					For lInd = MenuControl_StandardView To lCtrlN
@@ -1191,16 +1189,15 @@ Friend Module mImportPrefs
 						Input(1, sTemp)
 						Input(1, lValues(lInd))
 					Next lInd
-					' For example, values 1,1,0,0,0,1,0 give optStatus + optMessages +
-					' optMenuicons.
-					vStatus = OptWindow.optNone
-					If lValues(1) = 1 Then vStatus = OptWindow.optStatus
-					If lValues(2) = 1 Then vStatus = vStatus + OptWindow.optMessages
-					If lValues(3) = 1 Then vStatus = vStatus + OptWindow.optDimension
-					If lValues(4) = 1 Then vStatus = vStatus + OptWindow.optSketch
-					If lValues(5) = 1 Then vStatus = vStatus + OptWindow.optSplitWindows
-					If lValues(6) = 1 Then vStatus = vStatus + OptWindow.optMenuicons
-					If lValues(7) = 1 Then vStatus = vStatus + OptWindow.optMessagesTab
+					' For example, values 1,1,0,0,0,1,0 give Query + Dialog + Organizer.
+					vStatus = 0
+					If lValues(1) = 1 Then vStatus = OptWindow.Query
+					If lValues(2) = 1 Then vStatus = vStatus + OptWindow.Dialog
+					If lValues(3) = 1 Then vStatus = vStatus + OptWindow.ToolBar
+					If lValues(4) = 1 Then vStatus = vStatus + OptWindow.ViewParam
+					If lValues(5) = 1 Then vStatus = vStatus + OptWindow.Navigate
+					If lValues(6) = 1 Then vStatus = vStatus + OptWindow.Organizer
+					If lValues(7) = 1 Then vStatus = vStatus + OptWindow.MiniWindowEditor
 					Exit While
 				End If
 			End While
