@@ -118,7 +118,7 @@ Partial Class Form1
         End If
     End Sub
 
-    Private Sub txt_dtdloc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_dtdloc_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_dtdloc.TextChanged
         ToolTip1.SetToolTip(txt_dtdloc, txt_dtdloc.Text)
         txt_dtdloc.SelectionLength = 0
         enableButtons()
