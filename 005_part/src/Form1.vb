@@ -118,15 +118,15 @@ Public Class Form1
 				' taken first. The name must start with en, and the en\TB key is then exported.
 				For Each subN In subKey.GetSubKeyNames()
 					subName = subN.ToString
-					If InStr(1, subName, "Toolbar") Then
+					If InStr(1, subName, "Toolbar", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\" & subName, TempReg)
-					ElseIf InStr(1, subName, "UserBarIDs") Then
+					ElseIf InStr(1, subName, "UserBarIDs", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\UserBarIDs", TempReg)
-					ElseIf InStr(1, subName, "ButtonInfo") Then
+					ElseIf InStr(1, subName, "ButtonInfo", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\ButtonInfo", TempReg)
-					ElseIf InStr(1, subName, "FlyoutIDs") Then
+					ElseIf InStr(1, subName, "FlyoutIDs", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\FlyoutIDs", TempReg)
-					ElseIf InStr(1, subName, "Settings") Then
+					ElseIf InStr(1, subName, "Settings", CompareMethod.Text) Then
 						Call ExportButtonSize("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\Settings", TempReg)
 					ElseIf InStr(1, subName, "en") = 1 Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\en\TB", TempReg)
@@ -179,7 +179,7 @@ Public Class Form1
 			If rtn = MsgBoxResult.Yes Then
 				oConv.Start()
 				If oConv.Started Then
-					Cad.Exit(Save.AutomaticDarksave, Save.AutomaticDarksave)
+					Cad.Exit(Save.RequestSave, Save.RequestSave)
 				End If
 			Else
 				rtn = MsgBox("When you close MicroGDS you will need to do so" & vbCrLf & "without saving the settings." & vbCrLf & "Otherwise the new registry settings may be overwritten.", MsgBoxStyle.Exclamation, Nothing)
@@ -293,7 +293,7 @@ Public Class Form1
 				Console.WriteLine(nextLine)
 				If Mid(nextLine, 1, 1) = "[" Then
 					objNewFile.WriteLine(nextLine)
-				ElseIf Mid(nextLine, 1, 4) = "NAME" Then
+				ElseIf Mid(nextLine, 2, 4) = "NAME" Then
 					objNewFile.WriteLine(nextLine)
 					Do Until Strings.Right(nextLine, 1) <> "\" 'continuation line found
 						nextLine = objFile.ReadLine
@@ -391,18 +391,18 @@ Public Class Form1
 			If Mid(nextLine, 1, 1) = "[" Then
 				' Only section headers are examined. The scan stops at the first one naming the
 				' selected product/version, and the file is then imported unchanged.
-				If InStr(49, nextLine, Combo1.Text, CompareMethod.Text) Then 'correct section
+				If InStr(47, nextLine, Combo1.Text, CompareMethod.Text) Then 'correct section
 					Exit Do
 				End If
-				' Header lines share the 48-character prefix
-				' "[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\", so position 49 starts the
+				' Header lines share the 46-character prefix
+				' "[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\", so position 47 starts the
 				' product key. Product is the text up to the next backslash, e.g. "MicroGDS Pro
 				' 8.0" from "...\MicroGDS\MicroGDS Pro 8.0\Toolbar1]".
-				i = InStr(49, nextLine, "\", CompareMethod.Text)
-				Product = Mid(nextLine, 49, i - 49)
+				i = InStr(47, nextLine, "\", CompareMethod.Text)
+				Product = Mid(nextLine, 47, i - 47)
 				' Shared settings are keyed by version alone, so a header for the selected version
 				' needs no rewriting either.
-				If Mid(nextLine, 49) = sVersion & "\SharedSettings]" Then
+				If Mid(nextLine, 47) = sVersion & "\SharedSettings]" Then
 					Exit Do
 				End If
 				' ignoreDiff and modifyFile outlive this call, so answers given for one file are
@@ -439,16 +439,16 @@ Public Class Form1
 							nextLine = objFile.ReadLine()
 							istr = nextLine
 							If Mid(istr, 1, 1) = "[" Then
-								i = InStr(49, istr, "\", CompareMethod.Text)
-								Product = Mid(istr, 1, 48)
+								i = InStr(47, istr, "\", CompareMethod.Text)
+								Product = Mid(istr, 1, 46)
 								KeyPath = Mid(istr, i)
 								' For toolbars the product segment is replaced by the whole combo
 								' text, e.g. "MicroGDS Pro 8.0\Toolbar1]" becomes "MicroGDS Pro
 								' 10.0\en\TB\Toolbar1]" when version 9 or later is selected. A
 								' Settings header collapses onto the en\TB key itself.
 								If InStr(1, sInFile, "Toolbars.reg") > 0 Then
-									i = InStr(49, istr, "\", CompareMethod.Text)
-									Product = Mid(istr, 1, 48)
+									i = InStr(47, istr, "\", CompareMethod.Text)
+									Product = Mid(istr, 1, 46)
 									KeyPath = Mid(istr, i)
 									If sVersion < 9 Then
 										istr = Product & Combo1.Text & KeyPath
@@ -463,8 +463,8 @@ Public Class Form1
 									' replaces the segment, e.g.
 									' "...\MicroGDS\8.0\SharedSettings]" becomes
 									' "...\MicroGDS\10.0\SharedSettings]".
-									i = InStr(49, nextLine, "\", CompareMethod.Text)
-									Product = Mid(nextLine, 1, 48)
+									i = InStr(47, nextLine, "\", CompareMethod.Text)
+									Product = Mid(nextLine, 1, 46)
 									KeyPath = Mid(nextLine, i)
 									istr = Product & sVersion & KeyPath
 								End If
@@ -488,7 +488,7 @@ Public Class Form1
 								' hex:46 value there gets the same bytes appended for version 8
 								' and passes through unchanged for later versions, where the block
 								' below handles it.
-								If InStr(1, istr, "FlyoutIDs") > 0 Then
+								If InStr(1, istr, "FlyoutIDs", CompareMethod.Text) > 0 Then
 									objFileOut.WriteLine(istr)
 									nextLine = objFile.ReadLine()
 									If InStr(1, nextLine, "hex:46") > 0 Then
@@ -595,13 +595,13 @@ Public Class Form1
 				Dim sName, s As String
 				For Each s In objReg.GetSubKeyNames()
 					sName = s.ToString
-					If InStr(1, sName, "Toolbar") Then
+					If InStr(1, sName, "Toolbar", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "UserBarIDs") Then
+					ElseIf InStr(1, sName, "UserBarIDs", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "ButtonInfo") Then
+					ElseIf InStr(1, sName, "ButtonInfo", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
-					ElseIf InStr(1, sName, "FlyoutIDs") Then
+					ElseIf InStr(1, sName, "FlyoutIDs", CompareMethod.Text) Then
 						objReg.DeleteSubKey(s.ToString)
 					End If
 				Next
@@ -632,7 +632,7 @@ Public Class Form1
 			Dim key, k As String
 			For Each k In ProductKey.GetSubKeyNames()
 				key = k.ToString
-				If InStr(1, key, "MicroGDS") Then
+				If InStr(1, key, "MicroGDS", CompareMethod.Text) Then
 					Combo1.Items.Add(key)
 				End If
 			Next
@@ -675,7 +675,7 @@ Public Class Form1
 			For i = 0 To Combo1.Items.Count - 1
 				Combo1.SelectedIndex = i
 				sKey = RTrim(Combo1.SelectedItem.ToString)
-				If RTrim(Combo1.SelectedItem.ToString) = sActiveProduct Then
+				If LCase(RTrim(Combo1.SelectedItem.ToString)) = LCase(sActiveProduct) Then
 					StatusBarPanel1.Text = "Status: Active product is " & sActiveProduct
 					Exit For
 				End If
