@@ -65,6 +65,22 @@ Public Class ConvertTests
     End Function
 
     <Fact>
+    Public Sub LoadTakesTheVersionFromTheFileClassAndTheDtdFromItsSharedSettings()
+        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
+        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
+        Using form = DirectCast(Activator.CreateInstance(Form1), Form)
+            form.Show()
+            Assert.Equal("10.0", form.Controls.Find("mgds_version", True)(0).Text)
+            Assert.Equal("stubs/cadhost/host.dtd", form.Controls.Find("txt_dtdloc", True)(0).Text)
+            Assert.Equal("", Status(form))
+            ' The registry has no shared settings for 7.1.
+            SetText(form, "mgds_version", "7.1")
+            Assert.Equal("", form.Controls.Find("txt_dtdloc", True)(0).Text)
+            Assert.Equal("DTD not found please Browse", Status(form))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub StandardConversionWritesTheAreasAndLinesAsLayersOfObjects()
         Using form = StartForm(Gml, "10.0", "RadioStandard")
             Host.Click(form, "btn_ok")
