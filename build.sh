@@ -3,8 +3,9 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 make -C stubs/cadhost
+make -C stubs/htmlhelp
 dotnet build Dravarel.sln
 if [ "${1:-}" = test ]; then
-  LD_LIBRARY_PATH="$PWD/stubs/cadhost/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all \
+  LD_LIBRARY_PATH="$PWD/stubs/cadhost/bin:$PWD/stubs/htmlhelp/bin${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all \
     xvfb-run -a dotnet test Dravarel.sln --no-build
 fi

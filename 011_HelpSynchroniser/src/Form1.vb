@@ -89,7 +89,7 @@ Public Class Form1
 
         ' Keeps the path up to the dot of ".exe" and appends "chm", e.g. "C:\App\app.exe" %1 gives
         ' "C:\App\app.chm; without ".exe", helpFile stays unset.
-        p = InStr(1, d, ".exe")
+        p = InStr(1, d, ".exe", CompareMethod.Text)
         If p > 0 Then
             helpFile = Mid(d, 1, p)
             helpFile = helpFile + "chm"
