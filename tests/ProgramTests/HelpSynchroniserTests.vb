@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
-Imports Help_Synchroniser
 
 ''' <summary>
 ''' Help Synchroniser on the stand-ins: the host's command events come from the event file that
@@ -31,23 +30,27 @@ Public Class HelpSynchroniserTests
     Private Shared Function close(fd As Integer) As Integer
     End Function
 
-    ''' <summary>The open command of the file type that HKLM\Software\Classes\.MAN names.</summary>
-    Private Shared Sub SetOpenCommand(command As String)
-        Using key = Registry.LocalMachine.CreateSubKey("Software\Classes\.MAN")
-            key.SetValue("", "HostDrawing")
-        End Using
-        Using key = Registry.ClassesRoot.CreateSubKey("HostDrawing\shell\open\command")
-            key.SetValue("", command)
-        End Using
+    ''' <summary>The host's registry entries (stubs/registry/host.reg), through the regedit stand-in.</summary>
+    Private Shared Sub SeedRegistry()
+        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
+        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
     End Sub
 
-    ''' <summary>Shows the form, whose Load switches the event manager on; no events yet.</summary>
-    Private Shared Function StartForm(Optional openCommand As String = """C:\Host\host.exe"" ""%1""") As Form1
+    ''' <summary>
+    ''' Seeds the registry, with another open command of the drawing file class if one is given,
+    ''' and shows the form, whose Load finds the help file and switches the event manager on.
+    ''' </summary>
+    Private Shared Function StartForm(Optional openCommand As String = Nothing) As Help_Synchroniser.Form1
         Dim file As String = Path.Combine(Path.GetTempPath(), "cadhost-events.txt")
         IO.File.WriteAllText(file, Events)
         Environment.SetEnvironmentVariable("CADHOST_EVENTS", file)
-        SetOpenCommand(openCommand)
-        Dim form As New Form1
+        SeedRegistry()
+        If openCommand IsNot Nothing Then
+            Using key = Registry.ClassesRoot.OpenSubKey("HostFile100.Document\shell\open\command", True)
+                key.SetValue("", openCommand)
+            End Using
+        End If
+        Dim form As New Help_Synchroniser.Form1
         form.Show()
         Return form
     End Function
@@ -85,8 +88,8 @@ Public Class HelpSynchroniserTests
     <Fact>
     Public Sub EachNewCommandOpensItsTopicInTheHelpFileBesideTheHost()
         Using form = StartForm()
-            Assert.Equal({"HtmlHelp file=C:\Host\host.chm command=15 context=1001",
-                          "HtmlHelp file=C:\Host\host.chm command=15 context=1003"}, TopicsOpened(form))
+            Assert.Equal({"HtmlHelp file=/opt/cadhost/cadhost.chm command=15 context=1001",
+                          "HtmlHelp file=/opt/cadhost/cadhost.chm command=15 context=1003"}, TopicsOpened(form))
         End Using
     End Sub
 
@@ -119,5 +122,6 @@ Public Class HelpSynchroniserTests
         Using form = StartForm("""C:\Program Files\Host\HOST.EXE"" ""%1""")
             Assert.Equal("C:\Program Files\Host\HOST.chm", form.helpFile)
         End Using
+        SeedRegistry()
     End Sub
 End Class
