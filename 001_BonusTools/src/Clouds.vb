@@ -53,7 +53,7 @@ Module Clouds
                     ' Get pointer to end point of cloud.
                     Do
                         rc = Dravarel.MGDS.Cad.RubberBandArc(p, answer, "Second cloud point, Esc To Cancel", _
-                                Dravarel.MGDS.Snap.None, LastVertex, Dravarel.MGDS.RBandArc.FirstPoint, SubArc, oBulge)
+                                Dravarel.MGDS.Snap.Nothing, LastVertex, Dravarel.MGDS.RBandArc.PBP, SubArc, oBulge)
                     Loop Until rc = 1 Or rc = 3
                     If rc = 3 Then
                         Exit Do
@@ -61,7 +61,7 @@ Module Clouds
 
                 Else
                     rc = Dravarel.MGDS.Cad.RubberBandArc(p, answer, "Next cloud point, Esc To Cancel", _
-                            Dravarel.MGDS.Snap.None, PrevPt, Dravarel.MGDS.RBandArc.FirstPoint, SubArc, oBulge)
+                            Dravarel.MGDS.Snap.Nothing, PrevPt, Dravarel.MGDS.RBandArc.PBP, SubArc, oBulge)
                 End If
 
 

@@ -58,14 +58,14 @@ Module MProperties
 			GetSetLineStyle(cline)
 			GetSetCharStyle(ctext)
 			GetSetColourEx(salayobjValue, saRed, saGreen, saBlue, saHue)
-			If (cmode = SelectionMode.Object) Then
+			If (cmode = SelectionMode.Obj) Then
 				d1.CheckBox1.Enabled = True
 				d1.CheckBox2.CheckState = CheckState.Checked
 				d1.CheckBox2.CheckState = CheckState.Unchecked
 				d1.CheckBox2.Enabled = False
 				st1 = "Select source object, Enter to change options, Esc to quit"
 				st2 = "Select destination object, Enter to change options, Esc to quit"
-			ElseIf (cmode = SelectionMode.Primitive) Then
+			ElseIf (cmode = SelectionMode.Prim) Then
 				d1.CheckBox1.CheckState = CheckState.Unchecked
 				d1.CheckBox1.Enabled = False
 				d1.CheckBox2.Enabled = True
@@ -77,8 +77,8 @@ Module MProperties
 			SetCursorFromFile((My.Application.Info.DirectoryPath & "\picker.cur"))
 			Do
 				' Per the prompts, 2 is Enter, which opens the options dialog, and 3 is Esc.
-				s = GetArg(pinit, st4, st1, Snap.Entity)
-				If (s = Snapped.Ok) Then
+				s = GetArg(pinit, st4, st1, Snap.SEPrimitive)
+				If (s = Snapped.Mouse) Then
 					GetCurLayType(curlaytype)
 					' Items on Assembly layers are refused, so the loop asks again.
 					If (curlaytype = "Assembly") Then
@@ -142,8 +142,8 @@ Module MProperties
 			SetCursorFromFile("")
 			' Each applied pick sets ret to False, so only Esc ends this loop.
 			Do
-				s = GetArg(pinit, st4, st2, Snap.Entity)
-				If (s = Snapped.Ok) Then
+				s = GetArg(pinit, st4, st2, Snap.SEPrimitive)
+				If (s = Snapped.Mouse) Then
 					GetCurLayType(curlaytype)
 					If (curlaytype = "Assembly") Then
 						ret = False

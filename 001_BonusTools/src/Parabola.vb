@@ -439,10 +439,10 @@ Module Parabola
 		
 		tmpstr = "Snap tangent line"
 		Do
-			Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvLine, pchr, tmpstr, Dravarel.MGDS.Snap.Tap)
+			Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvLine, pchr, tmpstr, Dravarel.MGDS.Snap.SELine)
 			' Only snaps of kinds P, L, T, M, N and V are taken; other items ask again, and
 			' anything else returns 0.
-			If Rtn_arg = Dravarel.MGDS.Snapped.Item Then
+			If Rtn_arg = Dravarel.MGDS.Snapped.Mouse Then
 				If pchr = "P" Or pchr = "L" Or pchr = "T" Or pchr = "M" Or pchr = "N" Or pchr = "V" Then
 					Exit Do
 				End If
@@ -524,8 +524,8 @@ Module Parabola
 		Call Dravarel.MGDS.Cad.SelectPrim()
 		tmpstr = pMessage
 		Do
-			Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvSnap, pchr, tmpstr, Dravarel.MGDS.Snap.Tap)
-			If Rtn_arg = Dravarel.MGDS.Snapped.Item Then
+			Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvSnap, pchr, tmpstr, Dravarel.MGDS.Snap.SELine)
+			If Rtn_arg = Dravarel.MGDS.Snapped.Mouse Then
 				If pchr = "P" Or pchr = "L" Or pchr = "T" Or pchr = "M" Or pchr = "N" Or pchr = "V" Then
 					Exit Do
 				End If
@@ -547,8 +547,8 @@ Module Parabola
 			MsgBox(tmpstr, MsgBoxStyle.OKOnly Or MsgBoxStyle.Information Or MsgBoxStyle.SystemModal)
 			
 			Do
-				Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvSnap, pchr, tmpstr, Dravarel.MGDS.Snap.Tap)
-				If Rtn_arg = Dravarel.MGDS.Snapped.Item Then
+				Rtn_arg = Dravarel.MGDS.Cad.GetArg(cvSnap, pchr, tmpstr, Dravarel.MGDS.Snap.SELine)
+				If Rtn_arg = Dravarel.MGDS.Snapped.Mouse Then
 					If pchr = "P" Or pchr = "L" Or pchr = "T" Or pchr = "M" Or pchr = "N" Or pchr = "V" Then
 						rv = fGetLineFromPoint(cvSnap, cvLongLine1)
 						 

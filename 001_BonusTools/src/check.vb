@@ -39,7 +39,7 @@ Module check
 
             '* Find out whether graphic area has 3D or 2D translation
             WndDimension = Cad.GetSetWndDimension
-            If WndDimension <> WndDimension.gWDim3 Then
+            If WndDimension <> WndDimension.ThreeD Then
                 '** Work out size of 1 cm in window for use as vertex marking
                 Cad.GetZoomArea(XLow, YLow, XHigh, YHigh)
                 ' Marker is one hundredth of the zoom area diagonal, e.g. a 30 by 40 area gives a
@@ -51,17 +51,17 @@ Module check
                 Cad.SetCursorFromFile(My.Application.Info.DirectoryPath & "\check_vert.cur")
                 frm.CheckVertexText.Text = ""
                 frm.CheckvertexPos.Text = ""
-                HitResult = MUtilities.Hit("Select line primitive, Esc to cancel", Snap.gAuto, Here)
+                HitResult = MUtilities.Hit("Select line primitive, Esc to cancel", Snap.SELine, Here)
                 ' The links are read straight after the hit so that they refer to the picked
                 ' primitive.
                 PriE(0).llink = Cad.GetCurLayLink()
                 PriE(0).vlink = Cad.GetCurObjLink()
                 PriE(0).plink = Cad.GetCurPriLink()
                 Select Case HitResult
-                    Case Snapped.gSnapped
+                    Case Snapped.Mouse
                         Np = Cad.GetCurPriNP
                         Cad.GetCurPriPt(1, Ppt)
-                        If WndDimension = WndDimension.gWDim3 Then
+                        If WndDimension = WndDimension.ThreeD Then
                             '** Work out size of 1 cm in window for use as vertex marking
                             Cad.GetCurObjExtent(XLow, YLow, XHigh, YHigh)
                             ' In a 3D window the marker is sized from the picked object's extent,
@@ -92,7 +92,7 @@ Module check
                             frm.Update()
                             '**   Check that we can reach all points of primitive
                             '   switch to temp layer
-                            Cad.CreateFastDrawPhase(Cad.CreateTempLayer("Temp"), 100, PhStat.gPhOn)
+                            Cad.CreateFastDrawPhase(Cad.CreateTempLayer("Temp"), 100, PhStat.Editable)
                             '   set as draw phase
                             Cad.CurPhaseNum(-2)
                             '   here create a "U" shape around vertex
@@ -108,23 +108,23 @@ Module check
                             Cad.BulgeTo(1, VertexPt)
                             'Efficient undo
                             If Np > 2 Then
-                                HitResult = MUtilities.Hit("ENTER for next vertex, BkSp to delete this vertex, Esc to Cancel", Snap.gNoSnap, Here)
+                                HitResult = MUtilities.Hit("ENTER for next vertex, BkSp to delete this vertex, Esc to Cancel", Snap.Nothing, Here)
                             Else
-                                HitResult = Snapped.gMissed
+                                HitResult = Snapped.Backspace
                                 ' With 2 or fewer vertices a missed hit is asked again, so it can
                                 ' never reach the delete branch.
                                 Do
-                                    HitResult = MUtilities.Hit("ENTER for next vertex, Esc to Cancel", Snap.gNoSnap, Here)
-                                Loop While HitResult = Snapped.gMissed
+                                    HitResult = MUtilities.Hit("ENTER for next vertex, Esc to Cancel", Snap.Nothing, Here)
+                                Loop While HitResult = Snapped.Backspace
                             End If
                             Cad.Undo()
                             Select Case HitResult
-                                Case Snapped.gCancel
+                                Case Snapped.Escape
                                     frm.CheckVertexText.Text = ""
                                     frm.CheckvertexPos.Text = ""
                                     frm.Update()
                                     Exit Do
-                                Case Snapped.gMissed
+                                Case Snapped.Backspace
                                     ' The primitive is made current again after the undo before
                                     ' its vertex is deleted.
                                     Cad.CurPrimitive(PriE(0).llink, PriE(0).vlink, PriE(0).plink)
@@ -139,7 +139,7 @@ Module check
                             End Select
                             '**   Loop until done (could do this with 2 loops J=1 to NP,I=1 to J)
                         Loop While Not (j = Np) And Np >= 2
-                    Case Snapped.gCancel
+                    Case Snapped.Escape
                         Exit While
                 End Select
 
@@ -175,19 +175,19 @@ Module check
             Cad.DeselectAll()
             Cad.SelectPrim()
             While (1)
-                HitResult = MUtilities.Hit("Select line primitive to explode, Esc to cancel", Snap.gAuto, Here)
+                HitResult = MUtilities.Hit("Select line primitive to explode, Esc to cancel", Snap.SELine, Here)
                 PriE(0).llink = Cad.GetCurLayLink()
                 PriE(0).vlink = Cad.GetCurObjLink()
                 PriE(0).plink = Cad.GetCurPriLink()
 
                 Select Case HitResult
-                    Case Snapped.gSnapped
+                    Case Snapped.Mouse
                         Cad.CurPrimitive(PriE(0).llink, PriE(0).vlink, PriE(0).plink)
                         ' Only lines with more than two points are split.
                         If Cad.GetCurPriNP > 2 Then
                             Cad.SelectAdd()
                             Cad.CopySelection()
-                            Cad.CreateFastDrawPhase(Cad.CreateTempLayer("Temp"), 100, PhStat.gPhOn)
+                            Cad.CreateFastDrawPhase(Cad.CreateTempLayer("Temp"), 100, PhStat.Editable)
                             Cad.CurPhaseNum(-2)
                             Cad.CreateObject("temp:", Origin)
                             Cad.Paste()
@@ -203,15 +203,15 @@ Module check
                             'add temp primitive to the selction
                             Cad.CurPrimitive(Pri(0).llink, Pri(0).vlink, Pri(0).plink)
                             'and snip all primitive indexed by items 1 and 2
-                            Cad.SnipSel(Snip.gUndefined)
+                            Cad.SnipSel(Snip.DelNone)
                             'if we created the temp layer, delete it.
                             If Cad.IsCurLayTemp Then
                                 ' The layer is deleted only when it is a temporary one, so a
                                 ' drawing layer is never removed here.
-                                Cad.DeleteLayer(Cad.GetCurLayLink, Save.gSave)
+                                Cad.DeleteLayer(Cad.GetCurLayLink, Save.RequestSave)
                             End If
                         End If
-                    Case Snapped.gCancel
+                    Case Snapped.Escape
                         Exit While
                 End Select
             End While
