@@ -41,9 +41,15 @@ Module mduCalculate
 
         ' temp is the angle of the arc end, measured from the X axis.
         temp = AngleXOA + AngleAOB
-        Moment = ((angle / 8) - (Math.Sin(4 * angle) / 32)) _
-            + ((Math.Tan((AngleXOA) + (AngleAOB / 2)) * (Math.Sin(angle) ^ 4)) / 4) _
-            - (((Math.Cos(temp)) + (Math.Tan((AngleXOA) + (AngleAOB / 2)) * (Math.Sin(temp)))) * (Math.Sin(angle) ^ 3) / 3)
+        ' The general form multiplies by this tangent. On a horizontal chord its cosine is within
+        ' 1e-8 of zero, the tangent unbounded, and the reduced form is used instead.
+        If Math.Abs(Math.Cos((AngleXOA) + (AngleAOB / 2))) <= 0.00000001 Then
+            Moment = (angle / 8) - (Math.Sin(4 * angle) / 32) - (Math.Cos(temp) * (Math.Sin(angle) ^ 3) / 3)
+        Else
+            Moment = ((angle / 8) - (Math.Sin(4 * angle) / 32)) _
+                + ((Math.Tan((AngleXOA) + (AngleAOB / 2)) * (Math.Sin(angle) ^ 4)) / 4) _
+                - (((Math.Cos(temp)) + (Math.Tan((AngleXOA) + (AngleAOB / 2)) * (Math.Sin(temp)))) * (Math.Sin(angle) ^ 3) / 3)
+        End If
         ' Second moments scale with length to the fourth power. For Radius = 2 the unit-radius
         ' value is multiplied by 16.
         Moment = Moment * (Radius ^ 4)
@@ -207,6 +213,10 @@ Module mduCalculate
                     ibresult = fIsArcLineIntersect(Pt(t1 - 1), Pt(t1), _
                                                    Pt(t2 - 1), Pt(t2), _
                                                    bulge2, b2Axis)
+                Else
+                    'Arc1 Arc2
+                    ibresult = fIsTwoArcIntersect(Pt(t1 - 1), Pt(t1), bulge1, b1Axis, _
+                                                  Pt(t2 - 1), Pt(t2), bulge2, b2Axis)
                 End If
                 If ibresult Then
                     Erase Pt

@@ -43,6 +43,16 @@ struct Window {
     std::vector<Phase> phases;
 };
 
+// Bonus Tools' host pieces (edit.cpp, ui.cpp): toolbars and the undo markers' copies.
+struct Button { std::string tag, cmdLine, toolTip, bitmap; int type = 1, event = 0; };
+struct Toolbar { std::string name; std::vector<Button> buttons; };
+struct Snapshot {
+    std::vector<std::pair<std::string, std::string>> settings;
+    std::vector<Window> windows;
+    std::vector<Layer> layers;
+    int curPhase, curLay, curObj, curPri;
+};
+
 struct Model {
     std::vector<std::pair<std::string, std::string>> settings;  // "set" lines, in order
     std::map<std::string, std::string> attrstyles;
@@ -56,6 +66,11 @@ struct Model {
     int selectMode = 1;                         // SelectionMode: object 1, primitive 2
     std::vector<std::string> input;             // CADHOST_INPUT lines not yet used
     int conversations = 0;
+    std::vector<Toolbar> toolbars;
+    std::vector<Snapshot> undo;                 // undo markers, newest last
+    std::vector<Prim> clipboard;
+    Vec pen{0, 0, 0};                           // where MoveTo put the pen
+    int drawLay = -1, drawObj = -1, drawPri = -1;  // the line BulgeTo goes on with, -1 none
 };
 
 extern Model M;
@@ -83,3 +98,6 @@ bool globMatch(const std::string &pat, const std::string &name);
 void loadDrawing(const std::string &path);
 void saveDrawing(const std::string &path);
 int phaseStatusFromName(const std::string &s);
+
+// What a person would see in the host: one line on standard output.
+void shown(const char *format, ...);
