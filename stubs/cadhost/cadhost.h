@@ -43,6 +43,16 @@ struct Window {
     std::vector<Phase> phases;
 };
 
+// Bonus Tools' host pieces (edit.cpp, ui.cpp): toolbars and the undo markers' copies.
+struct Button { std::string tag, cmdLine, toolTip, bitmap; int type = 1, event = 0; };
+struct Toolbar { std::string name; std::vector<Button> buttons; };
+struct Snapshot {
+    std::vector<std::pair<std::string, std::string>> settings;
+    std::vector<Window> windows;
+    std::vector<Layer> layers;
+    int curPhase, curLay, curObj, curPri;
+};
+
 struct Model {
     std::vector<std::pair<std::string, std::string>> settings;  // "set" lines, in order
     std::map<std::string, std::string> attrstyles;
@@ -58,6 +68,11 @@ struct Model {
     int conversations = 0;
     std::vector<std::pair<std::string, std::string>> prefs;  // preferences (prefs.cpp)
     size_t templateScan = 0;                    // next entry for GetPrefNextTemplate
+    std::vector<Toolbar> toolbars;
+    std::vector<Snapshot> undo;                 // undo markers, newest last
+    std::vector<Prim> clipboard;
+    Vec pen{0, 0, 0};                           // where MoveTo put the pen
+    int drawLay = -1, drawObj = -1, drawPri = -1;  // the line BulgeTo goes on with, -1 none
 };
 
 extern Model M;
@@ -86,3 +101,6 @@ void loadDrawing(const std::string &path);
 void loadPrefs();  // the defaults, then CADHOST_PREFS
 void saveDrawing(const std::string &path);
 int phaseStatusFromName(const std::string &s);
+
+// What a person would see in the host: one line on standard output.
+void shown(const char *format, ...);
