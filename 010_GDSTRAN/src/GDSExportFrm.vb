@@ -52,9 +52,9 @@ Friend Class GDSExportFrm
     End Sub
 
     Private Sub ExportOKBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ExportOKBtn.Click
-        ' Hiding rather than closing keeps this instance undisposed, so its list selections stay
-        ' reachable through DefInstance.
-        DefInstance.Hide()
+        ' A modal dialog closed is not disposed, so its list selections stay reachable through
+        ' DefInstance.
+        DefInstance.Close()
     End Sub
 
     Private Sub WindowExportList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WindowExportList.SelectedIndexChanged

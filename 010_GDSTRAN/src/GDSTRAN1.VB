@@ -263,7 +263,7 @@ Module GDSTRAN1
             Select Case MsgBox(e_msg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, "GDS Transfer")
 
                 Case MsgBoxResult.Yes
-                    mgds_sessionId(0) = Dravarel.MGDS.Cad.StartMicroGDS(StartFileType.OPEN_FILE, 30000)
+                    mgds_sessionId(0) = Dravarel.MGDS.Cad.StartMicroGDS(StartFileType.MAN, 30000)
 
 
                     If mgds_sessionId(0) = 0 Then
@@ -292,10 +292,10 @@ Module GDSTRAN1
             'check system, is it Autolog, Microgds?
             Select Case mgds_sys
 
-                Case Sys.AUTOLOG
+                Case Sys.CadMulti
                     Cad.GetSetData(project_file)
 
-                Case Sys.MICROGDS
+                Case Sys.CadSingle
 
                     If Not For_Import And Not openBif Then
                         d_msg = 1
@@ -306,7 +306,7 @@ Module GDSTRAN1
 
                     Cad.GetSetData(project_file)
 
-                Case Sys.NONE 'No MicroGDS project
+                Case Sys.CadNoDocument 'No MicroGDS project
 
                     If Not For_Import And Not openBif Then
                         d_msg = 1
@@ -316,7 +316,7 @@ Module GDSTRAN1
                     Else
                         Cad.CreateMANFile()
                         Cad.GetSetData(project_file)
-                        Cad.WindowArrange(Arrange.OVERLAP)
+                        Cad.WindowArrange(Arrange.Cascade)
                     End If
             End Select
 
@@ -332,7 +332,7 @@ Module GDSTRAN1
                 Cad.GetMnemDefLV("L*DF", mdType, Length, PatFil, MaxLen, DefAtts, DefData)
             Catch ex As ApiException
                 Mnemonic = "L*DF"
-                mdType = AttributeType.MAN
+                mdType = AttributeType.Text
                 Length = 1
                 PatFil = 0
                 MaxLen = 132

@@ -66,6 +66,7 @@ Module IMPORT
                 If ignore_missing_drawings = False Then
                     NoBIFFORM.DefInstance.ShowDialog()
                 End If
+                pathfile = ""
             End If
         End If
         On Error GoTo 0
@@ -108,7 +109,7 @@ Module IMPORT
             ' Create a new window 
             Cad.CreateWnd()
 
-            Cad.WindowArrange(Arrange.Simple)
+            Cad.WindowArrange(Arrange.Cascade)
 
             Cad.SetUnits("mm", 2)
 
@@ -118,7 +119,7 @@ Module IMPORT
             Cad.SaveView()
             ' On Classic the view is saved to <alias dir>\<name>.WND; otherwise the window is
             ' named in the project.
-            If mgds_sys = Sys.Classic Then
+            If mgds_sys = Sys.CadMulti Then
                 Cad.SaveAs(pathWm)
             Else
                 Cad.NameSetWnd(xmultiplot_list(i).xmultiplot_name)
@@ -128,7 +129,7 @@ Module IMPORT
                 Dim t As Integer = s + xmultiplot_list(i).windows.offset
 
                 ' Do the necessary coordinate scaling - not required
-                Qu = Dravarel.MGDS.Quality.Best
+                Qu = Dravarel.MGDS.Quality.DetailMask
                 corner.x = 0.0
                 corner.y = 0.0
                 corner.x = 0.0
@@ -149,7 +150,7 @@ Module IMPORT
                     find_source_window(xmp_window_list(t).source_window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2)
                     rotn = atan2(xmp_window_list(t).source_rotation(1), xmp_window_list(t).source_rotation(0))
 
-                    If mgds_sys = Sys.Classic Then
+                    If mgds_sys = Sys.CadMulti Then
                         pathM = w_alias_dir & font_name & ".WND"
                     Else
                         pathM = font_name
@@ -157,7 +158,7 @@ Module IMPORT
                 Else
                     find_source_window(xmp_window_list(t).window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2)
 
-                    If mgds_sys = Sys.Classic Then
+                    If mgds_sys = Sys.CadMulti Then
                         pathM = w_alias_dir & font_name & ".WND"
                     Else
                         pathM = font_name
@@ -175,8 +176,8 @@ Module IMPORT
             Cad.DrawExtent()
 
             Cad.SaveView()
-            If (mgds_sys = Sys.Classic) Then
-                Cad.CloseWindow(Save.One)
+            If (mgds_sys = Sys.CadMulti) Then
+                Cad.CloseWindow(Save.RequestSave)
             Else
                 Cad.CloseView()
             End If
@@ -202,7 +203,7 @@ Module IMPORT
             ' Create a new window 
             Cad.CreateWnd()
 
-            Cad.WindowArrange(Arrange.Simple)
+            Cad.WindowArrange(Arrange.Cascade)
 
             Cad.SetUnits("mm", 2)
 
@@ -224,7 +225,7 @@ Module IMPORT
 
                 Cad.CreateLinkedLayer(lay_link, pen)
 
-                If (mgds_sys = Sys.Classic) Then
+                If (mgds_sys = Sys.CadMulti) Then
                     Cad.OwnLayer(lay_link)
                 End If
                 ' This selects phase j + 1, the 1-based position matching this loop index, before
@@ -235,7 +236,7 @@ Module IMPORT
 
                 ' A phase_visibility of 0 hides the phase whatever its drawing_status.
                 If phase_list(s).phase_visibility = 0 Then
-                    stat = PhStat.Nodisplay
+                    stat = PhStat.Invisible
                 Else
                     stat = phase_list(s).drawing_status
                 End If
@@ -285,9 +286,9 @@ Module IMPORT
             Dim pathW As String = w_alias_dir & window_list(i).fixed_name & ".WND"
             ' Save/name the new window 
             Cad.SaveView()
-            If (mgds_sys = Sys.Classic) Then
+            If (mgds_sys = Sys.CadMulti) Then
                 Cad.SaveAs(pathW)
-                Cad.CloseWindow(Save.Yes)
+                Cad.CloseWindow(Save.RequestSave)
             Else
                 Try
                     Cad.NameSetWnd(window_list(i).fixed_name)
@@ -295,8 +296,8 @@ Module IMPORT
                 Catch ex As Dravarel.MGDS.ApiException
                     ' A duplicate window name leaves the window open, so it is closed with save
                     ' instead. Any other ApiException is caught and ignored here.
-                    If ex.ErrorOccurred(AppErrorType.Processing, AppError.DuplicateWindowName) Then
-                        Cad.CloseWindow(Save.Yes)
+                    If ex.ErrorOccurred(AppErrorType.MGDS, AppError.InvalidWndName) Then
+                        Cad.CloseWindow(Save.RequestSave)
                     End If
                 End Try
             End If
@@ -319,12 +320,13 @@ Module IMPORT
         Dim c As New Dravarel.MGDS.Conversation
 
         Try
-            If mgds_sys = Sys.MicroGDS Then
+            If mgds_sys = Sys.CadSingle Then
                 c.Start(mgds_sessionId(0), 30000)
+                For i = 0 To drawing_list_count - 1
                 If Cad.LayerScanStart("*", old_layer, lay_link) Then
                     Do
                         If old_layer = drawing_list(i).drawing_name Then
-                            If Cad.ObjectScanLayer(lay_link, "", "**", ScanMode.Next, New Cad.Vector(0.0, 0.0, 0.0), New Cad.Vector(0.0, 0.0, 0.0)) Then
+                            If Cad.ObjectScanLayer(lay_link, "", "**", ScanMode.Entire, New Cad.Vector(0.0, 0.0, 0.0), New Cad.Vector(0.0, 0.0, 0.0)) Then
                                 ' there is an object with this layer name and the right type
                                 Try
                                     ' If the layer's object has no L*DF attribute, the
@@ -350,6 +352,7 @@ Module IMPORT
                         End If
                     Loop While Cad.LayerNext(old_layer, lay_link)
                 End If
+                Next
             Else
                 CF.Initialise()
                 For i = 0 To drawing_list_count - 1
@@ -385,7 +388,7 @@ Module IMPORT
     ''' </summary>
     Sub find_source_window(ByRef window As String, ByRef fixed_name As String, ByRef xl As Double, ByRef yl As Double, ByRef xh As Double, ByRef yh As Double)
         Dim i As Integer
-        For i = 0 To xmp_window_list_count - 1
+        For i = 0 To window_list_count - 1
             If window_list(i).window_name = window Then
                 fixed_name = window_list(i).fixed_name
                 If xmp_window_list(i).source_window_name = "" Then
@@ -424,7 +427,7 @@ Module IMPORT
             ' Alias type 2 lists the window aliases here, and type 1 below lists the layer
             ' aliases.
             list_type = CF.QAliasOpen(project_link, True, "*", 2)
-            If CF.QAliasHasCurrentRecord(0) Then
+            If CF.QAliasHasCurrentRecord(list_type) Then
                 Do
                     CF.QAliasGetName(list_type, aliasName)
                     CF.DBAliasDeref(project_link, aliasName, 2, window_alias_path, abs_path)
@@ -458,7 +461,7 @@ Module IMPORT
             aliasName = ""
 
             list_type = CF.QAliasOpen(project_link, True, "*", 1)
-            If CF.QAliasHasCurrentRecord(0) Then
+            If CF.QAliasHasCurrentRecord(list_type) Then
                 Do
                     CF.QAliasGetName(list_type, aliasName)
                     CF.DBAliasDeref(project_link, aliasName, 1, window_alias_path, abs_path)
@@ -511,10 +514,10 @@ Module IMPORT
             ' tdf_name keeps only the part after the last backslash. td_path below keeps the
             ' folder with its trailing backslash, which add_drawing_check puts before drawing file
             ' names.
-            tdf_name = Mid(tdf_name, InStrRev(tdf_name, "\") + 1)
+            tdf_name = Mid(tdf_name, InStrRev(Replace(tdf_name, "/", "\"), "\") + 1)
             td_path = StatusForm.DefInstance.SelectTDF.FileName
             If td_path <> "" Then
-                td_path = Mid(td_path, 1, InStrRev(td_path, "\"))
+                td_path = Mid(td_path, 1, InStrRev(Replace(td_path, "/", "\"), "\"))
 
                 ' The log file sits beside the TDF and is named up to the TDF's first dot, so
                 ' "C:\jobs\site.tdf" gives "C:\jobs\site.log".
@@ -522,7 +525,7 @@ Module IMPORT
                 logfile_open = 1
                 debug_msg(1, "Selected transfer definition file " & td_path & tdf_name)
 
-                If mgds_sys = Sys.Classic Then
+                If mgds_sys = Sys.CadMulti Then
                     ' if classic then ask which alias to import in to
                     select_import_alias(project_file)
                 Else
@@ -554,7 +557,7 @@ Module IMPORT
                     c.Start(mgds_sessionId(0), 30000)
                     check_for_style_table()
 
-                    Cad.ScreenUpdateMode(ScreenUpdate.Hold)
+                    Cad.ScreenUpdateMode(ScreenUpdate.Bulk)
 
                     import_drawings()
 
@@ -607,7 +610,7 @@ Module IMPORT
         Cad.GetSetWndName(link_name)
 
         ' ensure that the temporary window is in the correct format
-        Cad.WindowArrange(Arrange.Simple)
+        Cad.WindowArrange(Arrange.Cascade)
 
         Cad.SetUnits("mm", 2)
 
@@ -643,7 +646,7 @@ Module IMPORT
                         conversation_error()
                     End If
                 Loop
-                If mgds_sys = Sys.Classic Then
+                If mgds_sys = Sys.CadMulti Then
                     Try
                         ' Attempt to gain ownership to the layer.
                         Cad.OwnLayer(lay_link)
@@ -654,7 +657,7 @@ Module IMPORT
                 End If
 
                 ' Set the layer phase to construction.
-                Cad.CurPhaseStatus(PhStat.Construct)
+                Cad.CurPhaseStatus(PhStat.Editable)
 
                 ' Open the BIF file.
                 If drawing_list(j).pathname <> "" Then
@@ -697,23 +700,25 @@ Module IMPORT
             End Try
 
             ' Add the CIF data for this drawing.
+            If drawing_list(j).pathname <> "" Then
             path = Mid$(drawing_list(j).pathname, 1, Len(drawing_list(j).pathname) - 3) & "cif"
 
             read_CIF(path, lay_link)
+            End If
 
             ' disown and remove the 
-            If mgds_sys = Sys.Classic Then
+            If mgds_sys = Sys.CadMulti Then
                 ' On Classic only, this releases the ownership taken with OwnLayer and removes the
                 ' layer, both with save flags.
-                Cad.DisownLayer(lay_link, Save.One)
-                Cad.DeleteLayer(lay_link, Save.Yes)
+                Cad.DisownLayer(lay_link, Save.RequestSave)
+                Cad.DeleteLayer(lay_link, Save.RequestSave)
             End If
         Next j
         debug_msg(1, "Deleting temporary window")
         ' remove the temporary window
 
-        If mgds_sys = Sys.Classic Then
-            Cad.CloseWindow(Save.Yes)
+        If mgds_sys = Sys.CadMulti Then
+            Cad.CloseWindow(Save.RequestSave)
         Else
             ' Outside Classic, the temporary window is deleted by the name read into link_name
             ' above.
@@ -812,6 +817,7 @@ Module IMPORT
                         ' Only the first word of an xmultiplot name is kept, so "XP1 north
                         ' elevation" becomes "XP1".
                         val_ = InStr(transfer_defns(transfer_defn_cnt).entity_name, " ") ' has the xmultiplot got comments afterwards
+                        If val_ = 0 Then val_ = Len(transfer_defns(transfer_defn_cnt).entity_name)
                         transfer_defns(transfer_defn_cnt).entity_name = Trim$(Left$(transfer_defns(transfer_defn_cnt).entity_name, val_))
                     End If
 
@@ -1080,7 +1086,7 @@ Module IMPORT
         End If
 
         Cad.CurLayLink(assemblyLink)
-        Cad.ObjectGet(memberLink(memberID).llink, memberID, False)
+        Cad.ObjectGet(memberLink(memberID).llink, memberLink(memberID).vlink, False)
     End Sub
 
     ''' <summary>
@@ -1119,11 +1125,11 @@ Module IMPORT
         td_path = StatusForm.DefInstance.SelectTDF.FileName
 
         If (LCase(Mid(td_path, InStrRev(td_path, ".") + 1)) = "bif") Then
-            bif_dir = Mid(td_path, InStrRev(td_path, "\") + 1)
+            bif_dir = Mid(td_path, InStrRev(Replace(td_path, "/", "\"), "\") + 1)
             debug_msg(1, "Selected BIF file " & td_path)
         End If
 
-        If mgds_sys <> Sys.Classic Then
+        If mgds_sys <> Sys.CadMulti Then
             ' set classic window and layer aliases to zero length strings
             w_alias_name = Nothing
             l_alias_name = Nothing
@@ -1155,9 +1161,9 @@ Module IMPORT
 
 
             ' ensure that the temporary window is in the correct format
-            Cad.WindowArrange(Arrange.Simple)
+            Cad.WindowArrange(Arrange.Cascade)
 
-            If mgds_sys = Sys.MicroGDS Then
+            If mgds_sys = Sys.CadSingle Then
                 ' get the list of available existing layers prior to scan
                 If Cad.LayerScanStart(drawing_list(0).drawing_name, fgb_name, layLink) Then
                     debug_msg(1, "Drawing " & drawing_list(0).drawing_name & " found in layer " & layLink & " in project " & project_file)
@@ -1215,7 +1221,7 @@ Module IMPORT
                     End If
                 Loop
 
-                If mgds_sys = Sys.Classic Then
+                If mgds_sys = Sys.CadMulti Then
                     Try
                         ' Attempt to gain ownership to the layer.
                         Cad.OwnLayer(layLink)
@@ -1226,7 +1232,7 @@ Module IMPORT
                 End If
 
                 ' Set the layer phase to construction.
-                Cad.CurPhaseStatus(PhStat.Construct)
+                Cad.CurPhaseStatus(PhStat.Editable)
 
                 ' Open the BIF file.
                 If drawing_list(0).pathname <> "" Then
@@ -1257,15 +1263,15 @@ Module IMPORT
 
 
             ' disown and remove the 
-            If mgds_sys = Sys.Classic Then
-                Cad.DisownLayer(layLink, Save.One)
-                Cad.DeleteLayer(layLink, Save.Yes)
+            If mgds_sys = Sys.CadMulti Then
+                Cad.DisownLayer(layLink, Save.RequestSave)
+                Cad.DeleteLayer(layLink, Save.RequestSave)
             End If
             debug_msg(1, "Deleting temporary window")
             ' remove the temporary window
 
-            If mgds_sys = Sys.Classic Then
-                Cad.CloseWindow(Save.Yes)
+            If mgds_sys = Sys.CadMulti Then
+                Cad.CloseWindow(Save.RequestSave)
             Else
                 ' the window cannot be saved if there is another window in the project with the same name
                 If Not clashing_replace_layer Then

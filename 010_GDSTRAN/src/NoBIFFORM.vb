@@ -47,17 +47,17 @@ Friend Class NoBIFFORM
 	End Sub
 	
 	Private Sub NoBIFFORM_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-		' Load fires only on first display; the buttons only hide, so this runs once per instance.
+		' Shows the drawing found missing.
 		DrawingLabel.Text = missing_drawing_name
 	End Sub
 	
 	Private Sub IgnoreAllBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles IgnoreAllBtn.Click
-		' Only Ignore All sets this flag; Ignore just hides.
+		' Only Ignore All sets this flag; Ignore just closes.
 		ignore_missing_drawings = True
-		NoBIFFORM.DefInstance.Hide()
+		NoBIFFORM.DefInstance.Close()
 	End Sub
 	
 	Private Sub IgnoreBtn_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles IgnoreBtn.Click
-		NoBIFFORM.DefInstance.Hide()
+		NoBIFFORM.DefInstance.Close()
 	End Sub
 End Class

@@ -105,6 +105,7 @@ Partial Friend Class StatusForm
 	Public Sub mnu_export_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnu_export.Click
         ' Set before gdstran_Main so the call sees the chosen direction.
         For_Import = False
+        openBif = False
         gdstran_Main()
 	End Sub
 	
@@ -114,11 +115,13 @@ Partial Friend Class StatusForm
 	
 	Public Sub mnu_import_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnu_import.Click
         For_Import = True
+        openBif = False
         gdstran_Main()
 	End Sub
 
   Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         openBif = True
+        For_Import = False
         gdstran_Main()
   End Sub
 End Class

@@ -2,7 +2,9 @@
 // stand-in libraries' sources share. See stubs/cadhost/README for the file formats.
 #pragma once
 #include <cstdint>
+#include <cstdio>
 #include <map>
+#include <sstream>
 #include <string>
 #include <vector>
 
@@ -31,6 +33,8 @@ struct Layer {
     std::string name, label, type = "DRAWING";
     bool temp = false, owned = false;
     std::vector<Obj> objs;
+    int parentLay = 0, parentObj = 0;  // an assembly's layer: the assembly object that holds it
+    std::string folder;                // a new layer's folder in the project (its layer alias's)
 };
 
 struct Phase {
@@ -38,9 +42,21 @@ struct Phase {
     std::string lstyle, cstyle, inc;
 };
 
+// A photo of a window (its name, or its file on the project system) placed in another window.
+struct Photo {
+    std::string source;
+    double dest[4], src[4], rotation;  // extents as x1 y1 x2 y2
+};
+
 struct Window {
     std::string name;
     std::vector<Phase> phases;
+    double view[4] = {0, 0, 0, 0};     // the view's extent x1 y1 x2 y2
+    std::vector<Photo> photos;
+    std::string file, units = "mm";    // file: its window file (.WND) on the project system
+    int places = 2;
+    double axesScale = 1;
+    bool open = true;
 };
 
 struct Model {
@@ -48,7 +64,9 @@ struct Model {
     std::map<std::string, std::string> attrstyles;
     std::vector<Window> windows;
     std::vector<Layer> layers;
-    int curWnd = 0, curPhase = 0;          // index of the set window; current phase number
+    int curWnd = 0, curPhase = 0;          // index of the set window (-1 none); current phase number
+    int setLay = -1;                       // the set layer's link, -1 none
+    std::vector<int> layScan;              // layer links left to visit
     int curLay = -1, curObj = -1, curPri = -1;  // current links, -1 none
     std::string editObj, editLine = "ALL", editText = "ALL", editMaterial = "ALL";
     std::vector<std::pair<int, int>> objScan;   // (layer, object) links left to visit
@@ -80,6 +98,15 @@ Obj *curObject();
 Prim *curPrim();
 bool globMatch(const std::string &pat, const std::string &name);
 
-void loadDrawing(const std::string &path);
+// Reads a drawing file into the model; its layers go to `layers` (a drawing file such as a BIF
+// read into a list of its own). writeLayer writes one layer's lines of the same format.
+void loadDrawing(const std::string &path, std::vector<Layer> &layers = M.layers);
 void saveDrawing(const std::string &path);
+void writeLayer(FILE *f, const Layer &l);
+// A window in the drawing file, or as a window file (.WND: `phase <layer link> <label>` lines
+// that the file library reads, then the lines of readWindowLine); readWindowLine reads the lines
+// the two share: the view, photos, and for the last phase status, pen, lstyle, cstyle and inc.
+void writeWindow(FILE *f, const Window &w, bool wndFile);
+bool readWindowLine(const std::string &key, std::istringstream &in, Window &w);
 int phaseStatusFromName(const std::string &s);
+std::string rest(std::istringstream &in);  // the rest of the line, leading spaces dropped

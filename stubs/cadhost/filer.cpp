@@ -291,6 +291,7 @@ API int CFQLayerOpen(int dbid, int, const char *layFilter, const char *aliasFilt
         if (matches(layFilter, l.name) && matches(aliasFilter, aliasOf(it->second, l))) q.layers.push_back(l);
     return addHandle(queries, q);
 }
+API int CFQLayerClose(int q) { return (int)queries.erase(q); }
 API int CFQLayerHasCurrentRecord(int q) { return curLayer(q) != nullptr; }
 API int CFQLayerMoveFirst(int q) { return move(q, true, false); }
 API int CFQLayerMoveNext(int q) { return move(q, false, false); }

@@ -95,7 +95,7 @@ std::string nextInput() {
 }
 
 Window *setWindow() {
-    if (M.windows.empty()) return nullptr;
+    if (M.curWnd < 0 || M.curWnd >= (int)M.windows.size()) return nullptr;
     return &M.windows[M.curWnd];
 }
 
@@ -151,14 +151,44 @@ int phaseStatusFromName(const std::string &s) {
     return atoi(s.c_str());
 }
 
-static std::string rest(std::istringstream &in) {
+std::string rest(std::istringstream &in) {
     std::string r;
     std::getline(in, r);
     size_t b = r.find_first_not_of(" \t");
     return b == std::string::npos ? "" : r.substr(b);
 }
 
-void loadDrawing(const std::string &path) {
+// The lines of a text; "\r\n" and "\n" end a line.
+static std::vector<std::string> lines(const std::string &s) {
+    std::vector<std::string> v(1);
+    for (char c : s)
+        if (c == '\n') v.emplace_back();
+        else if (c != '\r') v.back() += c;
+    return v;
+}
+
+bool readWindowLine(const std::string &key, std::istringstream &in, Window &w) {
+    Phase *p = w.phases.empty() ? nullptr : &w.phases.back();
+    if (key == "view") in >> w.view[0] >> w.view[1] >> w.view[2] >> w.view[3];
+    else if (key == "photo") {
+        Photo ph{};
+        for (double &d : ph.dest) in >> d;
+        for (double &d : ph.src) in >> d;
+        in >> ph.rotation;
+        ph.source = rest(in);
+        w.photos.push_back(ph);
+    }
+    else if (!p) return false;
+    else if (key == "status") p->status = phaseStatusFromName(rest(in));
+    else if (key == "pen") in >> p->pen;
+    else if (key == "lstyle") p->lstyle = rest(in);
+    else if (key == "cstyle") p->cstyle = rest(in);
+    else if (key == "inc") p->inc += rest(in) + "\r\n";
+    else return false;
+    return true;
+}
+
+void loadDrawing(const std::string &path, std::vector<Layer> &layers) {
     std::ifstream f(path);
     std::string line;
     Layer *lay = nullptr;
@@ -188,8 +218,8 @@ void loadDrawing(const std::string &path) {
             M.windows.back().phases.push_back(p);
         }
         else if (key == "layer") {
-            M.layers.push_back(Layer());
-            lay = &M.layers.back();
+            layers.push_back(Layer());
+            lay = &layers.back();
             in >> lay->link;
             lay->name = rest(in);
             obj = nullptr; pri = nullptr;
@@ -198,6 +228,7 @@ void loadDrawing(const std::string &path) {
         else if (key == "type" && lay) lay->type = rest(in);
         else if (key == "temp" && lay) lay->temp = rest(in) == "1";
         else if (key == "owned" && lay) lay->owned = rest(in) == "1";
+        else if (key == "parent" && lay) in >> lay->parentLay >> lay->parentObj;
         else if (key == "object" && lay) {
             lay->objs.push_back(Obj());
             obj = &lay->objs.back();
@@ -207,7 +238,12 @@ void loadDrawing(const std::string &path) {
         }
         else if (key == "hook" && obj) in >> obj->hook.x >> obj->hook.y >> obj->hook.z;
         else if (key == "mnem" && obj) obj->mnem = rest(in);
-        else if (key == "attr" && obj) { std::string k; in >> k; obj->attrs.push_back({k, rest(in)}); }
+        else if (key == "attr" && obj) {  // an attribute's further lines repeat its name
+            std::string k;
+            in >> k;
+            if (!obj->attrs.empty() && obj->attrs.back().first == k) obj->attrs.back().second += "\r\n" + rest(in);
+            else obj->attrs.push_back({k, rest(in)});
+        }
         else if (key == "prim" && obj) {
             obj->prims.push_back(Prim());
             pri = &obj->prims.back();
@@ -219,6 +255,54 @@ void loadDrawing(const std::string &path) {
             pri->pts.push_back(p);
         }
         else if (key == "text" && pri) pri->text = rest(in);
+        else if (!M.windows.empty()) readWindowLine(key, in, M.windows.back());
+    }
+}
+
+void writeWindow(FILE *f, const Window &w, bool wndFile) {
+    if (!wndFile) fprintf(f, "window %s\n", w.name.c_str());
+    for (auto &p : w.phases) {
+        const char *status = statusNames[p.status >= 1 && p.status <= 4 ? p.status : 0];
+        if (wndFile) {
+            Layer *l = layerByLink(p.layer);
+            fprintf(f, "phase %d %s\n  status %s\n  pen %d\n", p.layer, l ? l->name.c_str() : "", status, p.pen);
+            if (!p.lstyle.empty()) fprintf(f, "  lstyle %s\n", p.lstyle.c_str());
+            if (!p.cstyle.empty()) fprintf(f, "  cstyle %s\n", p.cstyle.c_str());
+        } else {
+            fprintf(f, "phase %d %d status=%s pen=%d", p.num, p.layer, status, p.pen);
+            if (!p.lstyle.empty()) fprintf(f, " lstyle=%s", p.lstyle.c_str());
+            if (!p.cstyle.empty()) fprintf(f, " cstyle=%s", p.cstyle.c_str());
+            fprintf(f, "\n");
+        }
+        for (auto &entry : lines(p.inc))
+            if (!entry.empty()) fprintf(f, "  inc %s\n", entry.c_str());
+    }
+    if (w.view[0] || w.view[1] || w.view[2] || w.view[3])
+        fprintf(f, "view %.10g %.10g %.10g %.10g\n", w.view[0], w.view[1], w.view[2], w.view[3]);
+    for (auto &p : w.photos)
+        fprintf(f, "photo %.10g %.10g %.10g %.10g %.10g %.10g %.10g %.10g %.10g %s\n", p.dest[0], p.dest[1], p.dest[2],
+                p.dest[3], p.src[0], p.src[1], p.src[2], p.src[3], p.rotation, p.source.c_str());
+}
+
+void writeLayer(FILE *f, const Layer &l) {
+    fprintf(f, "layer %d %s\n", l.link, l.name.c_str());
+    if (!l.label.empty()) fprintf(f, "  label %s\n", l.label.c_str());
+    if (l.type != "DRAWING") fprintf(f, "  type %s\n", l.type.c_str());
+    if (l.temp) fprintf(f, "  temp 1\n");
+    if (l.owned) fprintf(f, "  owned 1\n");
+    if (l.parentLay) fprintf(f, "  parent %d %d\n", l.parentLay, l.parentObj);
+    for (auto &o : l.objs) {
+        fprintf(f, "  object %d %s\n", o.link, o.name.c_str());
+        if (o.hook.x || o.hook.y || o.hook.z) fprintf(f, "    hook %.10g %.10g %.10g\n", o.hook.x, o.hook.y, o.hook.z);
+        if (!o.mnem.empty()) fprintf(f, "    mnem %s\n", o.mnem.c_str());
+        for (auto &a : o.attrs)
+            for (auto &line : lines(a.second)) fprintf(f, "    attr %s %s\n", a.first.c_str(), line.c_str());
+        for (auto &p : o.prims) {
+            fprintf(f, "    prim %d %s %s %d\n", p.link, p.type.c_str(), p.style.c_str(), p.colour);
+            for (auto &pt : p.pts)
+                fprintf(f, "      pt %.10g %.10g %.10g %.10g\n", pt.p.x, pt.p.y, pt.p.z, pt.bulge);
+            if (!p.text.empty()) fprintf(f, "      text %s\n", p.text.c_str());
+        }
     }
 }
 
@@ -227,36 +311,8 @@ void saveDrawing(const std::string &path) {
     if (!f) return;
     for (auto &kv : M.settings) fprintf(f, "set %s %s\n", kv.first.c_str(), kv.second.c_str());
     for (auto &kv : M.attrstyles) fprintf(f, "attrstyle %s %s\n", kv.first.c_str(), kv.second.c_str());
-    for (auto &w : M.windows) {
-        fprintf(f, "window %s\n", w.name.c_str());
-        for (auto &p : w.phases) {
-            fprintf(f, "phase %d %d status=%s pen=%d", p.num, p.layer,
-                    statusNames[p.status >= 1 && p.status <= 4 ? p.status : 0], p.pen);
-            if (!p.lstyle.empty()) fprintf(f, " lstyle=%s", p.lstyle.c_str());
-            if (!p.cstyle.empty()) fprintf(f, " cstyle=%s", p.cstyle.c_str());
-            if (!p.inc.empty()) fprintf(f, " inc=%s", p.inc.c_str());
-            fprintf(f, "\n");
-        }
-    }
-    for (auto &l : M.layers) {
-        fprintf(f, "layer %d %s\n", l.link, l.name.c_str());
-        if (!l.label.empty()) fprintf(f, "  label %s\n", l.label.c_str());
-        if (l.type != "DRAWING") fprintf(f, "  type %s\n", l.type.c_str());
-        if (l.temp) fprintf(f, "  temp 1\n");
-        if (l.owned) fprintf(f, "  owned 1\n");
-        for (auto &o : l.objs) {
-            fprintf(f, "  object %d %s\n", o.link, o.name.c_str());
-            if (o.hook.x || o.hook.y || o.hook.z) fprintf(f, "    hook %.10g %.10g %.10g\n", o.hook.x, o.hook.y, o.hook.z);
-            if (!o.mnem.empty()) fprintf(f, "    mnem %s\n", o.mnem.c_str());
-            for (auto &a : o.attrs) fprintf(f, "    attr %s %s\n", a.first.c_str(), a.second.c_str());
-            for (auto &p : o.prims) {
-                fprintf(f, "    prim %d %s %s %d\n", p.link, p.type.c_str(), p.style.c_str(), p.colour);
-                for (auto &pt : p.pts)
-                    fprintf(f, "      pt %.10g %.10g %.10g %.10g\n", pt.p.x, pt.p.y, pt.p.z, pt.bulge);
-                if (!p.text.empty()) fprintf(f, "      text %s\n", p.text.c_str());
-            }
-        }
-    }
+    for (auto &w : M.windows) writeWindow(f, w, false);
+    for (auto &l : M.layers) writeLayer(f, l);
     fclose(f);
 }
 
