@@ -48,14 +48,15 @@ Partial Class AliasForm
         Me.AcceptButton = Me.OKBtn
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 13)
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(297, 105)
+        Me.ClientSize = New System.Drawing.Size(297, 125)
         Me.ControlBox = False
         Me.Controls.Add(Me.Frame1)
         Me.Controls.Add(Me.OKBtn)
         Me.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.Name = "AliasForm"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Location = New System.Drawing.Point(60, 440)
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Frame1.ResumeLayout(False)
         Me.ResumeLayout(False)
     End Sub

@@ -192,4 +192,48 @@ Public Class GdsTransferTests
                      "  inc NOT NOTE*|  inc *|view 0 -5 25 15|", Read("Plans/GROUND_FLOOR.WND").Replace(vbLf, "|"))
         Assert.Contains("UPPER.WND", Read("Plans/SHEET1.WND"))
     End Sub
+
+    <Fact>
+    Public Sub ExportOnTheSingleFileSystemIsRefused()
+        Host.Load("window Main" & vbLf)
+        Using form = StartForm()
+            Assert.Equal(0, Run(form, 2))
+            Assert.Contains("cannot export a MAN file to TDF", StatusText(form))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportWritesATransferSetThatImportsIntoAnEmptyProjectAsTheSameLayersAndWindows()
+        Dim ground = "phase 1 Walls|  status Editable|  pen 4|phase 2 Doors|  status Hittable|  pen 1|  cstyle BOLD|" &
+                     "  inc NOT TAG*|view -1 -2 30 20"
+        WriteFiles(New Dictionary(Of String, String) From {
+            {"Site/Site.cpd", Aliases & "|layer 1 Walls|folder Layers|layer 2 Doors|folder Layers"},
+            {"Site/Layers/1.LYR", "layer 1 Walls|  object 1 Wall|    prim 1 LINE SOLID 1|      pt 0 0 0 0|      pt 20 0 0 0.5"},
+            {"Site/Layers/2.LYR", "layer 2 Doors|  object 1 Door|    hook 5 0 0|    prim 1 TEXT STD 2|      pt 5 0 0 0|      text D1"},
+            {"Site/Plans/Ground.WND", ground},
+            {"Empty/Empty.cpd", Aliases}})
+        Host.Load(ProjectDrawing("Site/Site.cpd"))
+        Dim chooseAll As Action(Of Form) =
+            Sub(f)
+                For Each list In {"WindowExportList", "LayerExportList"}
+                    Dim box = DirectCast(f.Controls.Find(list, True)(0), ListBox)
+                    For i = 0 To box.Items.Count - 1
+                        box.SetSelected(i, True)
+                    Next
+                Next
+                DirectCast(f.Controls.Find("ExportOKBtn", True)(0), Button).PerformClick()
+            End Sub
+        Using form = StartForm()
+            Run(form, 2, "OKBtn", "OKBtn", chooseAll, Path.Combine(Folder, "SITE.tdf"))
+        End Using
+        Assert.Equal("drawing Walls WALLS.bif|drawing Doors DOORS.bif|window GROUND|", Read("SITE.tdf").Replace(vbLf, "|"))
+
+        Host.Load(ProjectDrawing("Empty/Empty.cpd"))
+        Using form = StartForm()
+            Run(form, ImportTdf, Path.Combine(Folder, "SITE.tdf"), "OKBtn", "OKBtn", "Cancel")
+        End Using
+        Assert.Equal(ground & "|", Read("Empty/Plans/GROUND.WND").Replace(vbLf, "|"))
+        Assert.Equal(Read("Site/Layers/1.LYR"), Read("Empty/Layers/1.LYR").Replace("    attr L*DF WALLS.bif" & vbLf, ""))
+        Assert.Equal(Read("Site/Layers/2.LYR"), Read("Empty/Layers/2.LYR").Replace("    attr L*DF DOORS.bif" & vbLf, ""))
+    End Sub
 End Class
