@@ -413,20 +413,25 @@ API int CadCreateFastDrawPhase(int llink, int colour, int status) {
     return 1;
 }
 
+bool project();                        // gdstran.cpp
+int saveProjectLayer(const Layer &l);  // gdstran.cpp
+
+// On the project system the layer stays in the project, its file written first on RequestSave.
 API int CadDeleteLayer(int llink, int saveFlag) {
-    (void)saveFlag;
     Layer *l = layerByLink(llink);
     if (!l) return fail(1028, "Invalid layer link");
+    if (project() && saveFlag == 2 && !saveProjectLayer(*l)) return 0;
     shown("Layer %s removed", l->name.c_str());
     for (auto &w : M.windows)
         w.phases.erase(std::remove_if(w.phases.begin(), w.phases.end(), [&](const Phase &p) { return p.layer == llink; }),
                        w.phases.end());
-    M.layers.erase(M.layers.begin() + (l - &M.layers[0]));
+    if (!project()) M.layers.erase(M.layers.begin() + (l - &M.layers[0]));
     auto sel = selection();
     sel.erase(std::remove_if(sel.begin(), sel.end(), [&](const Tri &t) { return t.l == llink; }), sel.end());
     setSelection(sel);
     if (M.curLay == llink) M.curLay = M.curObj = M.curPri = -1;
     if (M.drawLay == llink) M.drawPri = -1;
+    if (M.setLay == llink) M.setLay = -1;
     return 1;
 }
 
@@ -502,22 +507,6 @@ API int CadResetPrim() {
     setSetting("colour", std::to_string(p->colour) + " " + std::to_string(r) + " " + std::to_string(g) + " " +
                              std::to_string(b) + " " + std::to_string(a));
     setSetting(p->type == "TEXT" ? "charstyle" : "linestyle", p->style);
-    return 1;
-}
-
-// The object (llink, olink) moves (or, with copy, is copied) to the current layer.
-API int CadObjectGet(int llink, int olink, int copy) {
-    Layer *from = layerByLink(llink), *to = curLayer();
-    Obj *o = objByLink(from, olink);
-    if (!o) return fail(1027, "Invalid object link");
-    if (!to) return fail(1025, "No current layer");
-    Obj moved = *o;
-    if (copy) {
-        moved.link = newObjLink();
-        for (auto &p : moved.prims) p.link = newPrimLink() + (int)(&p - &moved.prims[0]);
-    } else from->objs.erase(from->objs.begin() + (o - &from->objs[0]));
-    to->objs.push_back(moved);
-    shown("Object %s %s to layer %s", moved.name.c_str(), copy ? "copied" : "moved", to->name.c_str());
     return 1;
 }
 

@@ -39,7 +39,7 @@ static std::pair<std::string, std::string> *findPref(const std::string &name) {
     return nullptr;
 }
 
-static void setPref(const std::string &name, const std::string &value) {
+void setPref(const std::string &name, const std::string &value) {
     if (auto *kv = findPref(name)) kv->second = value;
     else M.prefs.push_back({name, value});
 }
@@ -272,19 +272,25 @@ API int CadSetAngle(const char *units, int places) {
 }
 
 // The product and version: "set title <product> <version> ..." and "set version <major>.<minor>".
+// The version as `set version` says; Sys: CadNoDocument 0 (`set system none`, or no window),
+// CadSingle 1 (the single file, the default), CadMulti 2 (`set system project`).
 API int CadGetSystemType(int *major, int *minor) {
     std::string v = setting("version", "10.0");
     *major = atoi(v.c_str());
     *minor = v.find('.') == std::string::npos ? 0 : atoi(v.c_str() + v.find('.') + 1);
-    return M.windows.empty() ? 0 : 1;  // Sys: no document, or a single-user drawing
+    std::string s = setting("system", M.windows.empty() ? "none" : "single");
+    return s == "none" ? 0 : s == "project" ? 2 : 1;
 }
 
+// A new, unsaved single file with one window.
 API int CadCreateMANFile() {
     M.windows.assign(1, Window());
-    M.windows[0].name = "Untitled";
+    M.windows[0].name = "Window1";
     M.layers.clear();
     M.curWnd = M.curPhase = 0;
-    M.curLay = M.curObj = M.curPri = -1;
+    M.curLay = M.curObj = M.curPri = M.setLay = -1;
+    setSetting("system", "single");
+    setSetting("data", "");
     return 1;
 }
 

@@ -129,18 +129,10 @@ API int CadSetCursorFromFile(const char *file) {
 // The set window's settings, from the drawing's "set" lines.
 API int CadGetSetWndDimension() { return atoi(setting("dimension", "2").c_str()); }
 
-API int CadGetZoomArea(double *left, double *top, double *right, double *bottom) {
-    std::istringstream in(setting("zoom", "0 0 100 100"));
-    in >> *left >> *top >> *right >> *bottom;
-    return 1;
-}
-
-// "units <name> <decimal places>": the name goes in the buffer, the places are returned.
+// The set window's units: the name goes in the buffer, the decimal places are returned.
 API int CadGetSetUnitsF(char *buf, int max) {
-    std::istringstream in(setting("units", "m 3"));
-    std::string name;
-    int places = 3;
-    in >> name >> places;
-    putb(buf, max, name);
-    return places;
+    Window *w = setWindow();
+    if (!w) return fail(1162, "No current window", -1);
+    putb(buf, max, w->units);
+    return w->places;
 }

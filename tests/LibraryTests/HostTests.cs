@@ -3,6 +3,9 @@ using System.Runtime.InteropServices;
 using Dravarel.MGDS;
 using Xunit;
 
+// The stand-in reads its files through the process environment, which these tests set.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace LibraryTests
 {
     /// <summary>The wrapper's host-facing rules, against the host's stand-in (stubs/cadhost).</summary>

@@ -18,7 +18,7 @@ Public Class BonusToolsTests
 
     ''' <summary>A 2 by 2 square whose top side is a half circle bulging out, selected.</summary>
     Private Const Shape As String =
-        "set selection 1/11/101" & vbLf & "window Plan" & vbLf & "phase 1 1 status=Editable" & vbLf &
+        "set selection 1/11/101" & vbLf & "window Plan" & vbLf & "units m 3" & vbLf & "phase 1 1 status=Editable" & vbLf &
         "layer 1 Plan" & vbLf & "object 11 Outline" & vbLf & "prim 101 LINE SOLID 1" & vbLf &
         "pt 0 0 0 0" & vbLf & "pt 2 0 0 0" & vbLf & "pt 2 2 0 1" & vbLf & "pt 0 2 0 0" & vbLf & "pt 0 0 0 0" & vbLf
 
@@ -174,7 +174,7 @@ Public Class BonusToolsTests
 
     <Fact>
     Public Sub CheckRingsEachVertexAndBackspaceDeletesIt()
-        Host.Load(Path & "set zoom 0 0 30 40" & vbLf, "Mouse 14 0 0 1 12 102 V" & vbLf & "Enter" & vbLf & "Backspace" & vbLf & "Enter" & vbLf & "Enter" & vbLf & "Escape" & vbLf)
+        Host.Load(Path & "view 0 0 30 40" & vbLf, "Mouse 14 0 0 1 12 102 V" & vbLf & "Enter" & vbLf & "Backspace" & vbLf & "Enter" & vbLf & "Enter" & vbLf & "Escape" & vbLf)
         Dim texts As List(Of String) = Nothing
         Dim output As String = Shown("Check", texts)
         Assert.Empty(texts)
