@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.InteropServices
 Imports Dravarel.MGDS
 
 ''' <summary>
@@ -55,26 +54,12 @@ Public Class BonusToolsTests
         Return texts
     End Function
 
-    <DllImport("libc")>
-    Private Shared Function dup(fd As Integer) As Integer
-    End Function
-    <DllImport("libc")>
-    Private Shared Function dup2(fd As Integer, fd2 As Integer) As Integer
-    End Function
-
     ''' <summary>What the host printed (what a person would see) while the action ran (answered).</summary>
     Private Shared Function Shown(action As String, ByRef texts As List(Of String), Optional session As Integer = 1) As String
-        Dim file As String = IO.Path.GetTempFileName()
-        Dim saved As Integer = dup(1)
-        Using stream As New FileStream(file, FileMode.Create)
-            dup2(stream.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
-            Try
-                texts = Answered(action, session)
-            Finally
-                dup2(saved, 1)
-            End Try
-        End Using
-        Return IO.File.ReadAllText(file)
+        Dim replies As List(Of String) = Nothing
+        Dim text = Host.StandardOutputOf(Sub() replies = Answered(action, session))
+        texts = replies
+        Return text
     End Function
 
     ''' <summary>While the timer runs, each modal form that opens is handed to answer.</summary>

@@ -66,8 +66,7 @@ Public Class ConvertTests
 
     <Fact>
     Public Sub LoadTakesTheVersionFromTheFileClassAndTheDtdFromItsSharedSettings()
-        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
-        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
+        Host.SeedRegistry()
         Using form = DirectCast(Activator.CreateInstance(Form1), Form)
             form.Show()
             Assert.Equal("10.0", form.Controls.Find("mgds_version", True)(0).Text)

@@ -44,8 +44,7 @@ Public Class EnvironmentCopyTests
     ''' <summary>The host's registry entries, imported afresh through the regedit stand-in.</summary>
     Private Shared Sub SeedRegistry()
         Registry.CurrentUser.DeleteSubKeyTree("Software\Dravarel", False)
-        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
-        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
+        Host.SeedRegistry()
     End Sub
 
     ''' <summary>Starts the host with a drawing and preferences, then the program afresh.</summary>

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Reflection
-Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
 
 ''' <summary>
@@ -17,24 +16,6 @@ Public Class HelpSynchroniserTests
         "CommandStart 0 7248" & vbLf &
         "CommandEnd 0 7248" & vbLf &
         "CommandStart 0 1003" & vbLf
-
-    <DllImport("libc")>
-    Private Shared Function dup(fd As Integer) As Integer
-    End Function
-
-    <DllImport("libc")>
-    Private Shared Function dup2(fd As Integer, fd2 As Integer) As Integer
-    End Function
-
-    <DllImport("libc")>
-    Private Shared Function close(fd As Integer) As Integer
-    End Function
-
-    ''' <summary>The host's registry entries (stubs/registry/host.reg), through the regedit stand-in.</summary>
-    Private Shared Sub SeedRegistry()
-        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
-        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
-    End Sub
 
     ''' <summary>
     ''' Seeds the registry, with another open command of the drawing file class if one is given,
@@ -68,21 +49,16 @@ Public Class HelpSynchroniserTests
     ''' closed).
     ''' </summary>
     Private Shared Function TopicsOpened(form As Form) As List(Of String)
-        Dim file As String = Path.Combine(Path.GetTempPath(), "htmlhelp-output.txt")
         Dim answering = Host.AnswerDialogs(form)
-        Dim saved As Integer = dup(1)
-        Using output As New FileStream(file, FileMode.Create)
-            dup2(output.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
-            Dim until As Date = Date.Now.AddSeconds(1)
-            Do While Date.Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(10)
-            Loop
-            dup2(saved, 1)
-        End Using
-        close(saved)
+        Dim output = Host.StandardOutputOf(Sub()
+                                               Dim until As Date = Date.Now.AddSeconds(1)
+                                               Do While Date.Now < until
+                                                   Application.DoEvents()
+                                                   Threading.Thread.Sleep(10)
+                                               Loop
+                                           End Sub)
         answering.Stop()
-        Return IO.File.ReadAllLines(file).Where(Function(l) l.StartsWith("HtmlHelp ")).ToList()
+        Return output.Split({vbLf}, StringSplitOptions.None).Where(Function(l) l.StartsWith("HtmlHelp ")).ToList()
     End Function
 
     <Fact>

@@ -22,6 +22,40 @@ Module Host
         CadhostReset()
     End Sub
 
+    <DllImport("libc")>
+    Private Function dup(fd As Integer) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Function dup2(fd As Integer, fd2 As Integer) As Integer
+    End Function
+
+    <DllImport("libc")>
+    Private Function close(fd As Integer) As Integer
+    End Function
+
+    ''' <summary>Imports the host's registry entries (stubs/registry/host.reg) through the regedit stand-in.</summary>
+    Public Sub SeedRegistry()
+        Dim hostReg = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/registry/host.reg"))
+        Shell("regedit /I /S """ & hostReg & """", AppWinStyle.Hide, True)
+    End Sub
+
+    ''' <summary>What the process writes on standard output (where the stand-ins print) while work runs.</summary>
+    Public Function StandardOutputOf(work As Action) As String
+        Dim file As String = Path.GetTempFileName()
+        Dim saved As Integer = dup(1)
+        Using stream As New FileStream(file, FileMode.Create)
+            dup2(stream.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
+            Try
+                work()
+            Finally
+                dup2(saved, 1)
+                close(saved)
+            End Try
+        End Using
+        Return IO.File.ReadAllText(file)
+    End Function
+
     ''' <summary>The texts of the message boxes closed by AnswerDialogs.</summary>
     Public DialogTexts As New List(Of String)
 
