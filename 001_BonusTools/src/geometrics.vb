@@ -7,6 +7,7 @@ Module geometrics
     Sub GetGeometrics()
         Dim newForm As New geoMain
         newForm.ShowDialog()
+        newForm.Dispose()
     End Sub
 
 End Module

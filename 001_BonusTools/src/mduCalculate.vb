@@ -264,6 +264,9 @@ Module mduCalculate
         Call fSolveIntersectionFromTwoCircle(SolveValue(0), SolveValue(1), OP, rP, OQ, rQ)
 
         For i1 = 0 To 1
+            ' An end point of either arc, such as the vertex two consecutive arcs share, is no
+            ' crossing, as in the line tests.
+            If PosEqPos(SolveValue(i1), P1) Or PosEqPos(SolveValue(i1), P2) Or PosEqPos(SolveValue(i1), Q1) Or PosEqPos(SolveValue(i1), Q2) Then Continue For
             ' A point lies on the arc when it is on the same side of the chord as the arc
             ' midpoint. In that case the chord test returns False.
             If Not (fIsTwoLineIntersectForArc(P1, P2, IP1, SolveValue(i1))) Then

@@ -232,7 +232,8 @@ static bool samePos(const Vec &a, const Vec &b) {
 }
 
 // Each selected line is cut at its inner vertices that the current primitive shares, one line
-// per piece (the first keeps the line's link). No piece is deleted here.
+// per piece (the first keeps the line's link). No piece is deleted here; the selection is
+// dropped with the cut.
 API int CadSnipSel(int delFlag) {
     (void)delFlag;
     Prim *cutter = curPrim();
@@ -259,6 +260,7 @@ API int CadSnipSel(int delFlag) {
         }
         shown("Snipped the line %d/%d/%d into %zu lines", t.l, t.o, t.p, pieces.size());
     }
+    setSelection({});
     return 1;
 }
 

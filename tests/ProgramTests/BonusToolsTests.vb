@@ -254,7 +254,10 @@ Public Class BonusToolsTests
     End Sub
 
     <Fact>
-    Public Sub GeometricAsksBeforeUsingALineWhoseArcsCross()
+    Public Sub GeometricAsksBeforeUsingALineWhoseArcsCrossButNotForArcsMeetingAtAVertex()
+        Host.Load(Shape.Replace("pt 0 0 0 0" & vbLf & "pt 2 0 0 0" & vbLf & "pt 2 2 0 1" & vbLf & "pt 0 2 0 0" & vbLf & "pt 0 0 0 0",
+                                "pt 20 0 0 0.3" & vbLf & "pt 27 3 0 0.5" & vbLf & "pt 22 8 0 0" & vbLf & "pt 18 5 0 0" & vbLf & "pt 20 0 0 0"))
+        Assert.Equal({"GEOMETRIC PROPERTIES"}, Answered("Geometric"))
         Host.Load(Shape.Replace("pt 2 0 0 0" & vbLf & "pt 2 2 0 1" & vbLf & "pt 0 2 0 0", "pt 4 0 0 0" & vbLf & "pt 4 -2 0 1" & vbLf & "pt 0 -2 0 0").
                   Replace("pt 0 0 0 0" & vbLf & "pt 4", "pt 0 0 0 1" & vbLf & "pt 4"))
         Assert.Contains("Include Self-Intersected line" & vbCrLf & "Continue?", Answered("Geometric", answer:=DialogResult.No))
@@ -285,10 +288,11 @@ Public Class BonusToolsTests
     End Sub
 
     <Fact>
-    Public Sub ExplodeSplitsALineIntoItsSpansAndRemovesTheTemporaryCopy()
-        Host.Load(Path, "Mouse 14 0 0 1 12 102 V" & vbLf & "Escape" & vbLf)
+    Public Sub ExplodeSplitsEachPickedLineIntoItsSpansAndRemovesTheTemporaryCopy()
+        Host.Load(Path & "object 14 Path" & vbLf & "prim 104 LINE SOLID 1" & vbLf & "pt 20 0 0 0.5" & vbLf & "pt 24 0 0 0" & vbLf & "pt 24 4 0 0" & vbLf,
+                  "Mouse 14 0 0 1 12 102 V" & vbLf & "Mouse 24 0 0 1 14 104 V" & vbLf & "Escape" & vbLf)
         Assert.Empty(Answered("Explode"))
-        Assert.Equal({"10 0 0, 14 0 0", "14 0 0, 14 3 0", "14 3 0, 18 3 0"}, Lines("Path").Select(Function(l) l.ToString()))
+        Assert.Equal({"10 0 0, 14 0 0", "14 0 0, 14 3 0", "14 3 0, 18 3 0", "20 0 0.5, 24 0 0", "24 0 0, 24 4 0"}, Lines("Path").Select(Function(l) l.ToString()))
         Assert.Empty(Lines("temp:"))
     End Sub
 End Class
