@@ -445,11 +445,12 @@ Public Class Form1
 								' For toolbars the product segment is replaced by the whole combo
 								' text, e.g. "MicroGDS Pro 8.0\Toolbar1]" becomes "MicroGDS Pro
 								' 10.0\en\TB\Toolbar1]" when version 9 or later is selected. A
-								' Settings header collapses onto the en\TB key itself.
+								' Settings header collapses onto the en\TB key itself. A file from version
+								' 9 or later has its en\TB taken out of the key path first.
 								If InStr(1, sInFile, "Toolbars.reg") > 0 Then
 									i = InStr(47, istr, "\", CompareMethod.Text)
 									Product = Mid(istr, 1, 46)
-									KeyPath = Mid(istr, i)
+									KeyPath = Replace(Mid(istr, i), "\en\TB", "", 1, 1, CompareMethod.Text)
 									If sVersion < 9 Then
 										istr = Product & Combo1.Text & KeyPath
 									Else

@@ -203,18 +203,20 @@ Public Class EnvironmentCopyTests
     End Sub
 
     <Fact>
-    Public Sub ShortcutsComeBackAndGoIntoAnotherVersionThroughARewrittenCopy()
+    Public Sub ShortcutsComeBackAndGoWithToolbarsIntoAnotherVersionThroughRewrittenCopies()
         SeedRegistry()
         Using form = Start(Host10, "")
-            Run(form, True, False, False, True)
+            Run(form, True, False, True, True)
             Assert.DoesNotContain("NAME1", Beside("Shortcut.reg"))
             SetValue("10.0\SharedSettings", "AccelTable", New Byte() {1})
             Run(form, False, False, False, True)
             Assert.Equal({"Yes No", "OK"}, Host.DialogTexts)
             Assert.Equal(16, DirectCast(Value("10.0\SharedSettings", "AccelTable"), Byte()).Length)
             Choose(form, "microgds pro 9.0")
-            Run(form, False, False, False, True, DialogResult.No, DialogResult.Yes)
+            Run(form, False, False, True, True, DialogResult.No, DialogResult.Yes)
         End Using
+        Assert.Equal({"Standard", "Drawing tools"}, {Value("MicroGDS Pro 9.0\en\TB\Toolbar1", "Name"), Value("MicroGDS Pro 9.0\en\TB\Toolbar2", "Name")})
+        Assert.Equal(30, DirectCast(Value("MicroGDS Pro 9.0\en\TB\Toolbar1", "Buttons"), Byte()).Length)
         Assert.Contains("[HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\9.0\SharedSettings]", Beside("Copy of Shortcut.reg"))
         Using keys = Registry.CurrentUser.OpenSubKey(Products & "9.0\SharedSettings")
             Assert.Equal({"AccelTable"}, keys.GetValueNames())
