@@ -112,9 +112,9 @@ Module GDSTRAN1
         Dim t_atan2 As Double
         If Math.Abs(c) < 1.0E-10 Then
             If s > 0 Then
-                atan2 = 1.570796326795
-            Else
                 atan2 = -1.570796326795
+            Else
+                atan2 = 1.570796326795
             End If
         Else
             t_atan2 = Math.Atan(Math.Abs(s / c))

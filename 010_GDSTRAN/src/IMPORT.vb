@@ -147,7 +147,7 @@ Module IMPORT
                 If xmp_window_list(t).source_window_name <> "" Then
                     ' font_name receives the source window's fixed name, which becomes the window
                     ' file on Classic or the window name the photo shows.
-                    find_source_window(xmp_window_list(t).source_window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2)
+                    find_source_window(xmp_window_list(t).source_window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
                     rotn = atan2(xmp_window_list(t).source_rotation(1), xmp_window_list(t).source_rotation(0))
 
                     If mgds_sys = Sys.CadMulti Then
@@ -156,7 +156,7 @@ Module IMPORT
                         pathM = font_name
                     End If
                 Else
-                    find_source_window(xmp_window_list(t).window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2)
+                    find_source_window(xmp_window_list(t).window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
 
                     If mgds_sys = Sys.CadMulti Then
                         pathM = w_alias_dir & font_name & ".WND"
@@ -386,21 +386,21 @@ Module IMPORT
     ''' The loop does not stop at a match, so the last matching entry wins. With no match, the ByRef
     ''' outputs keep the caller's values, including font_name from the previous photo.
     ''' </summary>
-    Sub find_source_window(ByRef window As String, ByRef fixed_name As String, ByRef xl As Double, ByRef yl As Double, ByRef xh As Double, ByRef yh As Double)
+    Sub find_source_window(ByRef window As String, ByRef fixed_name As String, ByRef xl As Double, ByRef yl As Double, ByRef xh As Double, ByRef yh As Double, ByVal t As Integer)
         Dim i As Integer
         For i = 0 To window_list_count - 1
             If window_list(i).window_name = window Then
                 fixed_name = window_list(i).fixed_name
-                If xmp_window_list(i).source_window_name = "" Then
+                If xmp_window_list(t).source_window_name = "" Then
                     xl = window_list(i).extent.x1
                     yl = window_list(i).extent.y1
                     xh = window_list(i).extent.x2
                     yh = window_list(i).extent.y2
                 Else
-                    xl = xmp_window_list(i).source_extent.x1
-                    yl = xmp_window_list(i).source_extent.y1
-                    xh = xmp_window_list(i).source_extent.x2
-                    yh = xmp_window_list(i).source_extent.y2
+                    xl = xmp_window_list(t).source_extent.x1
+                    yl = xmp_window_list(t).source_extent.y1
+                    xh = xmp_window_list(t).source_extent.x2
+                    yh = xmp_window_list(t).source_extent.y2
                 End If
             End If
         Next
@@ -1053,7 +1053,11 @@ Module IMPORT
         If cifScan = False Then
             If Cad.ObjectScan("E") Then
                 Do
-                    Cad.GetAttVal("R*BIFReferenceID", refString)
+                    Try
+                        Cad.GetAttVal("R*BIFReferenceID", refString)
+                    Catch e As Dravarel.MGDS.ApiException
+                        refString = ""
+                    End Try
                     If refString <> "" Then
                         If CInt(refString) > m Then
                             ' Preserve keeps links already stored when a higher id enlarges the

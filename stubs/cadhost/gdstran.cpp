@@ -108,7 +108,8 @@ Layer *projectLayer(int link) {
 }  // namespace
 
 // Writes a project layer (with its assemblies' layers) to its file; a layer new to the project
-// database gets its entry there, with the L* attributes of its first object as mnemonics.
+// database gets its entry there, with the L* attributes of its objects and its assemblies'
+// members as mnemonics (the first value of each).
 int saveProjectLayer(const Layer &l) {
     std::vector<int> links = databaseLinks();
     std::string folder = databaseValue(l.link, "", "folder");
@@ -117,9 +118,13 @@ int saveProjectLayer(const Layer &l) {
         FILE *f = fopen(data().c_str(), "a");
         if (!f) return fail(1007, "Can't write the project database " + data());
         fprintf(f, "layer %d %s\n  folder %s\n", l.link, l.name.c_str(), folder.c_str());
-        if (!l.objs.empty())
-            for (auto &a : l.objs[0].attrs)
-                if (a.first.compare(0, 2, "L*") == 0) fprintf(f, "  mnem %s %s\n", a.first.c_str(), a.second.c_str());
+        std::map<std::string, std::string> mnems;
+        for (auto &x : M.layers)
+            if (x.link == l.link || x.parentLay == l.link)
+                for (auto &o : x.objs)
+                    for (auto &a : o.attrs)
+                        if (a.first.compare(0, 2, "L*") == 0) mnems.emplace(a.first, a.second);
+        for (auto &m : mnems) fprintf(f, "  mnem %s %s\n", m.first.c_str(), m.second.c_str());
         fclose(f);
     }
     FILE *f = create(layerFile(folder, l.link));
@@ -133,11 +138,17 @@ int saveProjectLayer(const Layer &l) {
 
 namespace {
 
+// Past every layer of the drawing and, on the project system, of the project's layer files.
 int nextLayerLink() {
     int link = 0;
     for (auto &l : M.layers) link = std::max(link, l.link);
     if (project())
-        for (int l : databaseLinks()) link = std::max(link, l);
+        for (int l : databaseLinks()) {
+            std::vector<Layer> read;
+            loadDrawing(layerFile(databaseValue(l, "", "folder"), l), read);
+            for (auto &x : read) link = std::max(link, x.link);
+            link = std::max(link, l);
+        }
     return link + 1;
 }
 
@@ -181,6 +192,8 @@ bool writeLayers(const std::string &path, const Window &w) {
             if (std::find(seen.begin(), seen.end(), l->link) == seen.end()) {
                 seen.push_back(l->link);
                 writeLayer(f, *l);
+                for (auto &child : M.layers)
+                    if (child.parentLay == l->link) writeLayer(f, child);
             }
     fclose(f);
     return true;
@@ -241,7 +254,7 @@ API int CadGetMnemDefLVF(const char *mnem, int *type, int *maxNumList, int *min,
     return putb(prompt, promptMax, part[4]) && putb(words, wordsMax, part[5]);
 }
 
-// Attributes of the current object; one it lacks reads as "".
+// Attributes of the current object; reading one it lacks fails.
 API int CadAttVal(const char *mnem, const char *value) {
     Obj *o = curObject();
     if (!o) return noObject();
@@ -255,7 +268,7 @@ API int CadGetAttValF(const char *mnem, char *buf, int max) {
     if (!o) return noObject();
     for (auto &a : o->attrs)
         if (a.first == mnem) return putb(buf, max, a.second);
-    return putb(buf, max, "");
+    return fail(1004, std::string("The object has no attribute ") + mnem);
 }
 
 API int CadGetXMLDoctypeF(char *buf, int max, const char *element) { return putb(buf, max, std::string("<!DOCTYPE ") + (element ? element : "") + ">"); }
@@ -358,8 +371,9 @@ API int CadNameSetWndW(const uint16_t *name) {
     return 1;
 }
 
-// SaveAs writes the set window as a window file (.wnd), its layers as a drawing file
-// (.bif/.aif), or the whole drawing (any other name); the drawing also goes to CADHOST_SAVE.
+// SaveAs writes the set window as a window file (.wnd), its layers (with their assemblies'
+// layers) as a drawing file (.bif/.aif), or the whole drawing (any other name); the drawing
+// also goes to CADHOST_SAVE.
 API int CadSaveAs(const char *file) {
     std::string path = slashes(file ? file : ""), ext = extension(path);
     Window *w = setWindow();
@@ -499,22 +513,34 @@ API int CadDisownLayer(int llink, int save) {
 
 // Takes the layer out of the set window; on the single file the layer is deleted, on the
 // project system it stays in the project (saved first when asked).
-// The objects of a drawing file's first layer go into the layer (after its own, or in their
-// place), numbered on from its objects.
+// The objects of a drawing file's first layer go into the layer (after its own, or in place of
+// them and their assemblies' layers), numbered on from its objects; the layers of their
+// assemblies come as new layers.
 API int CadOpenBifInLayer(const char *file, int llink, int replace) {
     std::string path = slashes(file ? file : "");
     if (!std::ifstream(path)) return fail(1006, "Can't read " + path);
     std::vector<Layer> read;
     loadDrawing(path, read);
+    if (!layerByLink(llink)) return noLayer();
+    if (replace)
+        M.layers.erase(std::remove_if(M.layers.begin(), M.layers.end(), [&](const Layer &a) { return a.parentLay == llink; }), M.layers.end());
     Layer *l = layerByLink(llink);
-    if (!l) return noLayer();
     if (replace) l->objs.clear();
     int link = 0;
     for (auto &o : l->objs) link = std::max(link, o.link);
+    std::map<int, int> moved;  // the file's object links and their new ones
     if (!read.empty())
         for (auto o : read[0].objs) {
+            moved[o.link] = link + 1;
             o.link = ++link;
             l->objs.push_back(o);
+        }
+    for (auto a : read)
+        if (a.parentLay == read[0].link) {
+            a.parentLay = llink;
+            a.parentObj = moved[a.parentObj];
+            a.link = nextLayerLink();
+            M.layers.push_back(a);
         }
     return 1;
 }

@@ -20,7 +20,8 @@ Public Class GdsTransferTests
         {"GROUND.wdf", "window Ground floor|extent 0 -5 25 15|phase PLAN1 plan1.fgb|status Editable|pen 3|" &
                        "phase PLAN2 plan2.fgb|lstyle DASHED|exclude NOTE*|include *"},
         {"UPPER.wdf", "window Upper|extent 0 0 10 10|phase PLAN2 plan2.fgb"},
-        {"SHEET1.xmp", "photo Upper|extent 0 0 200 150"}}
+        {"SHEET1.xmp", "photo Upper|extent 0 0 200 150|rotation 0 1|" &
+                       "photo Ground floor|extent 200 0 400 150|source Upper|source_extent 2 2 4 4"}}
 
     ''' <summary>Writes the files (lines separated by "|") into the test folder, emptied first.</summary>
     Private Shared Sub WriteFiles(files As Dictionary(Of String, String))
@@ -119,10 +120,11 @@ Public Class GdsTransferTests
         Assert.Contains("window Main" & vbLf & "window GROUND_FLOOR" & vbLf & "phase 1 1 status=Editable pen=3" & vbLf &
                         "phase 2 3 status=Visible pen=2 lstyle=DASHED" & vbLf & "  inc NOT NOTE*" & vbLf & "  inc *" & vbLf &
                         "view 0 -5 25 15" & vbLf & "window UPPER" & vbLf & "phase 1 3 status=Visible pen=1" & vbLf & "view 0 0 10 10" & vbLf &
-                        "window SHEET1" & vbLf & "view 0 0 200 150" & vbLf & "photo 0 0 200 150 0 0 10 10 -0 UPPER" & vbLf, drawing)
+                        "window SHEET1" & vbLf & "view 0 0 400 150" & vbLf & "photo 0 0 200 150 0 0 10 10 -1.570796327 UPPER" & vbLf &
+                        "photo 200 0 400 150 2 2 4 4 -0 UPPER" & vbLf, drawing)
         Assert.Contains("layer 1 PLAN1" & vbLf & "  object 1 Wall" & vbLf & "    attr R*BIFReferenceID 11" & vbLf &
                         "    attr L*DF plan1.fgb", drawing)
-        Assert.Contains("  object 4 DOORS" & vbLf & "    hook 12 0 0" & vbLf & "    attr RCount 2" & vbLf & "    attr RNotes " & vbLf &
+        Assert.Contains("  object 4 DOORS" & vbLf & "    hook 12 0 0" & vbLf & "    attr RCount 2" & vbLf &
                         "    attr RNotes Two doors" & vbLf & "    attr RNotes 900 wide" & vbLf &
                         "layer 2 DOORS" & vbLf & "  type Assembly" & vbLf & "  parent 1 4" & vbLf & "  object 2 Door", drawing)
         Assert.Contains("layer 3 PLAN2" & vbLf & "  object 1 Label" & vbLf & "    attr L*DF plan2.fgb", drawing)
@@ -136,6 +138,7 @@ Public Class GdsTransferTests
         Using form = StartForm()
             form.Menu.MenuItems(1).MenuItems(1).PerformClick()
             Program.GetType("GDSTRAN.GDSTRAN1").GetField("For_Import").SetValue(Nothing, True)  ' as a TDF import leaves it
+            Program.GetType("GDSTRAN.IMPORT").GetField("clashing_replace_layer").SetValue(Nothing, False)  ' with no Replace answered
             Run(form, 0, Path.Combine(Folder, "PLAN1.bif"))
             Assert.Contains("Creating temporary window", StatusText(form))
         End Using
@@ -178,8 +181,9 @@ Public Class GdsTransferTests
     Private Const Aliases As String = "alias window Plans|path .\Plans|alias layer Layers|path .\Layers"
 
     <Fact>
-    Public Sub ImportFromTdfIntoAProjectWritesItsLayersDatabaseEntriesAndWindowFiles()
+    Public Sub ImportFromTdfIntoAProjectWritesItsLayersDatabaseEntriesAndWindowFilesAndAgainAnsweredReplaceGivesTheSameLayers()
         Dim files As New Dictionary(Of String, String)(SampleSet) From {{"Empty.cpd", Aliases}}
+        files("PLAN1.cif") = files("PLAN1.cif").Replace("#MEMBER 12", "#MEMBER 11|   #MEMBER 12")  ' Wall, which L*DF goes on, joins the assembly
         WriteFiles(files)
         Host.Load(ProjectDrawing("Empty.cpd"))
         Using form = StartForm()
@@ -191,6 +195,13 @@ Public Class GdsTransferTests
         Assert.Equal("phase 1 PLAN1|  status Editable|  pen 3|phase 3 PLAN2|  status Visible|  pen 2|  lstyle DASHED|" &
                      "  inc NOT NOTE*|  inc *|view 0 -5 25 15|", Read("Plans/GROUND_FLOOR.WND").Replace(vbLf, "|"))
         Assert.Contains("UPPER.WND", Read("Plans/SHEET1.WND"))
+
+        Dim layer1 = Read("Layers/1.LYR")
+        Host.Load(ProjectDrawing("Empty.cpd"))
+        Using form = StartForm()
+            Run(form, ImportTdf, Path.Combine(Folder, "SITE.tdf"), "OKBtn", "OKBtn", "ClashReplaceBtn", "ClashReplaceBtn", "Cancel")
+        End Using
+        Assert.Equal(layer1.Replace("layer 2 DOORS", "layer 4 DOORS"), Read("Layers/1.LYR"))
     End Sub
 
     <Fact>
@@ -203,13 +214,14 @@ Public Class GdsTransferTests
     End Sub
 
     <Fact>
-    Public Sub ExportWritesATransferSetThatImportsIntoAnEmptyProjectAsTheSameLayersAndWindows()
-        Dim ground = "phase 1 Walls|  status Editable|  pen 4|phase 2 Doors|  status Hittable|  pen 1|  cstyle BOLD|" &
+    Public Sub ExportWritesATransferSetThatImportsIntoAnEmptyProjectAsTheSameLayersAssembliesAndWindows()
+        Dim ground = "phase 1 Walls|  status Editable|  pen 4|phase 3 Doors|  status Hittable|  pen 1|  cstyle BOLD|" &
                      "  inc NOT TAG*|view -1 -2 30 20"
         WriteFiles(New Dictionary(Of String, String) From {
-            {"Site/Site.cpd", Aliases & "|layer 1 Walls|folder Layers|layer 2 Doors|folder Layers"},
-            {"Site/Layers/1.LYR", "layer 1 Walls|  object 1 Wall|    prim 1 LINE SOLID 1|      pt 0 0 0 0|      pt 20 0 0 0.5"},
-            {"Site/Layers/2.LYR", "layer 2 Doors|  object 1 Door|    hook 5 0 0|    prim 1 TEXT STD 2|      pt 5 0 0 0|      text D1"},
+            {"Site/Site.cpd", Aliases & "|layer 1 Walls|folder Layers|layer 3 Doors|folder Layers"},
+            {"Site/Layers/1.LYR", "layer 1 Walls|  object 1 Wall|    prim 1 LINE SOLID 1|      pt 0 0 0 0|      pt 20 0 0 0.5|" &
+                                  "  object 2 GATE|    attr RCount 1|layer 2 GATE|  type Assembly|  parent 1 2|  object 1 Post|    hook 4 0 0"},
+            {"Site/Layers/3.LYR", "layer 3 Doors|  object 1 Door|    hook 5 0 0|    prim 1 TEXT STD 2|      pt 5 0 0 0|      text D1"},
             {"Site/Plans/Ground.WND", ground},
             {"Empty/Empty.cpd", Aliases}})
         Host.Load(ProjectDrawing("Site/Site.cpd"))
@@ -234,6 +246,6 @@ Public Class GdsTransferTests
         End Using
         Assert.Equal(ground & "|", Read("Empty/Plans/GROUND.WND").Replace(vbLf, "|"))
         Assert.Equal(Read("Site/Layers/1.LYR"), Read("Empty/Layers/1.LYR").Replace("    attr L*DF WALLS.bif" & vbLf, ""))
-        Assert.Equal(Read("Site/Layers/2.LYR"), Read("Empty/Layers/2.LYR").Replace("    attr L*DF DOORS.bif" & vbLf, ""))
+        Assert.Equal(Read("Site/Layers/3.LYR"), Read("Empty/Layers/3.LYR").Replace("    attr L*DF DOORS.bif" & vbLf, ""))
     End Sub
 End Class
