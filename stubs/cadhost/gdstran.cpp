@@ -95,14 +95,27 @@ std::string layerFile(std::string folder, int link) {
     return dir + "/" + std::to_string(link) + ".LYR";
 }
 
+// The layers of a project layer's file: the layer and its assemblies' layers.
+std::vector<Layer> layerFileLayers(int link) {
+    std::vector<Layer> read;
+    loadDrawing(layerFile(databaseValue(link, "", "folder"), link), read);
+    return read;
+}
+
 // A layer of the drawing; on the project system one not yet read comes from its file.
 Layer *projectLayer(int link) {
     Layer *l = layerByLink(link);
     if (l || !project()) return l;
-    std::vector<Layer> read;
-    loadDrawing(layerFile(databaseValue(link, "", "folder"), link), read);
+    std::vector<Layer> read = layerFileLayers(link);
     M.layers.insert(M.layers.end(), read.begin(), read.end());
     return layerByLink(link);
+}
+
+// A layer followed by its assemblies' layers, as layer and drawing files hold them.
+void writeLayerWithAssemblies(FILE *f, const Layer &l) {
+    writeLayer(f, l);
+    for (auto &child : M.layers)
+        if (child.parentLay == l.link) writeLayer(f, child);
 }
 
 }  // namespace
@@ -129,9 +142,7 @@ int saveProjectLayer(const Layer &l) {
     }
     FILE *f = create(layerFile(folder, l.link));
     if (!f) return fail(1007, "Can't write layer " + std::to_string(l.link));
-    writeLayer(f, l);
-    for (auto &child : M.layers)
-        if (child.parentLay == l.link) writeLayer(f, child);
+    writeLayerWithAssemblies(f, l);
     fclose(f);
     return 1;
 }
@@ -144,9 +155,7 @@ int nextLayerLink() {
     for (auto &l : M.layers) link = std::max(link, l.link);
     if (project())
         for (int l : databaseLinks()) {
-            std::vector<Layer> read;
-            loadDrawing(layerFile(databaseValue(l, "", "folder"), l), read);
-            for (auto &x : read) link = std::max(link, x.link);
+            for (auto &x : layerFileLayers(l)) link = std::max(link, x.link);
             link = std::max(link, l);
         }
     return link + 1;
@@ -191,9 +200,7 @@ bool writeLayers(const std::string &path, const Window &w) {
         if (Layer *l = layerByLink(p.layer))
             if (std::find(seen.begin(), seen.end(), l->link) == seen.end()) {
                 seen.push_back(l->link);
-                writeLayer(f, *l);
-                for (auto &child : M.layers)
-                    if (child.parentLay == l->link) writeLayer(f, child);
+                writeLayerWithAssemblies(f, *l);
             }
     fclose(f);
     return true;
@@ -529,6 +536,7 @@ API int CadOpenBifInLayer(const char *file, int llink, int replace) {
     int link = 0;
     for (auto &o : l->objs) link = std::max(link, o.link);
     std::map<int, int> moved;  // the file's object links and their new ones
+    int next = nextLayerLink();
     if (!read.empty())
         for (auto o : read[0].objs) {
             moved[o.link] = link + 1;
@@ -539,7 +547,7 @@ API int CadOpenBifInLayer(const char *file, int llink, int replace) {
         if (a.parentLay == read[0].link) {
             a.parentLay = llink;
             a.parentObj = moved[a.parentObj];
-            a.link = nextLayerLink();
+            a.link = next++;
             M.layers.push_back(a);
         }
     return 1;
