@@ -111,12 +111,12 @@ public partial class Cad {
 		// The engine writes at most Capacity characters into this buffer, so a longer error text
 		// is truncated rather than overflowing.
 		StringBuilder err_sb = new StringBuilder(8192) ;
-		// A FALSE return means the engine could not supply its error text; the fallback message is
-		// used instead.
+		// A FALSE return means the engine could not supply its error text; the label stays empty
+		// and the fallback message is used only if an exception is thrown.
 		if (MCad.CadGetErrorTextF(err_sb, err_sb.Capacity) != (int)BOOL.FALSE) {
 			label = err_sb.ToString() ;
         } else {
-            label = Marshal.PtrToStringUni(IsiMessage.isiMsg(215u));
+            label = string.Empty;
         }
 
         // The numbered message is consulted only when the engine gave no text, so engine text
