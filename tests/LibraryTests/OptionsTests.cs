@@ -1,3 +1,4 @@
+using System;
 using Dravarel.MGDS.ImportExport;
 using Xunit;
 using ExportPdf = Dravarel.MGDS.Export.PDF;
@@ -19,6 +20,17 @@ namespace LibraryTests
             Assert.Equal(ExportPdf.Format.PDF_1_5, back.Format);
             Assert.Equal(ExportPdf.LayerCreation.None, back.LayerCreation);
             Assert.False(back.Compressed);
+        }
+
+        [Fact]
+        public void RepeatedXmlAndCreateLoadNoNewSerializerAssemblies()
+        {
+            var options = new ExportPdf.Options();
+            ExportPdf.Options.Create(options.Xml());
+            int loaded = AppDomain.CurrentDomain.GetAssemblies().Length;
+            for (int i = 0; i < 3; i++)
+                ExportPdf.Options.Create(options.Xml());
+            Assert.Equal(loaded, AppDomain.CurrentDomain.GetAssemblies().Length);
         }
 
         [Fact]

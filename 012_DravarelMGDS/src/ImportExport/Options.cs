@@ -1,4 +1,5 @@
 using System;
+using System.Collections.Generic;
 using System.IO;
 using System.Text;
 using System.Xml;
@@ -17,6 +18,26 @@ namespace Dravarel.MGDS.ImportExport
         /// </summary>
         protected abstract Type[] ExtraTypes { get; }
 
+        private static readonly Dictionary<string, XmlSerializer> serializers = new Dictionary<string, XmlSerializer>();
+
+        private static XmlSerializer GetSerializer(Type type, Type[] extraTypes)
+        {
+            StringBuilder key = new StringBuilder(type.AssemblyQualifiedName);
+            if (extraTypes != null)
+                foreach (Type extra in extraTypes)
+                    key.Append('|').Append(extra == null ? "" : extra.AssemblyQualifiedName);
+            lock (serializers)
+            {
+                XmlSerializer serializer;
+                if (!serializers.TryGetValue(key.ToString(), out serializer))
+                {
+                    serializer = new XmlSerializer(type, extraTypes);
+                    serializers.Add(key.ToString(), serializer);
+                }
+                return serializer;
+            }
+        }
+
         /// <summary>
         /// Converts an XML representation into an instance of the given options class.
         /// </summary>
@@ -29,7 +50,7 @@ namespace Dravarel.MGDS.ImportExport
             // The serializer is built for T plus the given extra types; any concrete subclass of
             // an abstract member type that may appear in the XML must be listed, or deserializing
             // an element of that subclass throws InvalidOperationException.
-            XmlSerializer serializer = new XmlSerializer(typeof(T), extraTypes);
+            XmlSerializer serializer = GetSerializer(typeof(T), extraTypes);
             // The cast succeeds only when the XML root matches the XML type name of T, so XML
             // written by one options class cannot be read back through another class's Create.
             return (T)serializer.Deserialize(new StringReader(xml));
@@ -43,7 +64,7 @@ namespace Dravarel.MGDS.ImportExport
             // GetType() rather than typeof(Options) is used so that the runtime subclass, with its
             // own XML type name and members, is what gets serialized, together with the extra
             // types that subclass declares.
-            XmlSerializer serializer = new XmlSerializer(GetType(), ExtraTypes);
+            XmlSerializer serializer = GetSerializer(GetType(), ExtraTypes);
             StringBuilder builder = new StringBuilder();
             XmlWriterSettings settings = new XmlWriterSettings();
             // The declaration is left out so the text can be embedded in, or compared with, other
