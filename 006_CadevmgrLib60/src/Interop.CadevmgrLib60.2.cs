@@ -11,7 +11,7 @@ namespace CadevmgrLib60 {
     [ComImport()]
     [System.Runtime.InteropServices.GuidAttribute("442AFF30-EBDD-11D1-965C-0000F875A70E")]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(4096)]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable)]
     public interface _DCadEvMgr60 {
         
         // void AboutBox ();
@@ -29,7 +29,7 @@ namespace CadevmgrLib60 {
     /// </summary>
     [ComImport()]
     [System.Runtime.InteropServices.GuidAttribute("8DE60AA0-EBDC-11D1-BC1F-0060970C324A")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(4096)]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(TypeLibTypeFlags.FDispatchable)]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _DCadEvMgrEvents60 {
         
@@ -265,8 +265,8 @@ namespace CadevmgrLib60 {
                     [MarshalAs(UnmanagedType.BStr)] ref string ObjectFilter);
         
         /// <summary>
-        /// The short bNot comes before the style string; the other SetEdit* events, and
-        /// SetEditColour at DispId 47, use the same bNot-then-string layout.
+        /// The short bNot comes before the style string; SetEditCharStyle, SetEditMaterial and
+        /// SetEditColour (DispId 47) use the same bNot-then-string layout.
         /// </summary>
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         [DispId(32)]

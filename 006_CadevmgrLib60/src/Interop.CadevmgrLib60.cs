@@ -44,10 +44,10 @@ namespace CadevmgrLib60 {
 			// The connection point ID is built from 16 bytes in the layout System.Guid(byte[])
 			// expects. It must match the source interface the container exposes, or
 			// FindConnectionPoint fails and no connection point is stored.
-			System.Guid cbuid = new System.Guid(new byte[] { 232, 248, 162, 191, 174, 83, 211, 17, 154, 141, 0, 16, 90, 72, 250, 103 });
+			System.Guid guid = new System.Guid(new byte[] { 232, 248, 162, 191, 174, 83, 211, 17, 154, 141, 0, 16, 90, 72, 250, 103 });
 			// Request the connection point.
-			m_ConnectionPointContainer.FindConnectionPoint(ref cbuid, out pCP);
-			m_ConnectionPoint = (IConnectionPoint)pCP;
+			m_ConnectionPointContainer.FindConnectionPoint(ref guid, out pCP);
+			m_ConnectionPoint = pCP;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		public void add_MicroGDSStart(_DMGDSListenerEvents_MicroGDSStartEventHandler handler) {
