@@ -3,8 +3,7 @@ using System.Runtime.InteropServices;
 namespace CadevmgrLib60
 {
 	/// <summary>
-	/// Unlike the other handlers, SessionID is passed by value, so changes do not return to the
-	/// caller.
+	/// SessionID is passed by value, so changes do not return to the caller.
 	/// </summary>
 	[ComVisible(false)]
 	public delegate void _DMGDSListenerEvents_MicroGDSStartEventHandler(int SessionID);

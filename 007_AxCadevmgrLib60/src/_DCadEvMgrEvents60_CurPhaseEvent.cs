@@ -2,7 +2,7 @@
 
 namespace AxCadevmgrLib60 {
   /// <summary>
-  /// Phase number and link travel together; nReserved is stored but read nowhere in these files.
+  /// Phase number and link travel together; nReserved is copied in and back like the others.
   /// </summary>
   public class _DCadEvMgrEvents60_CurPhaseEvent {
     public int phaseNum;

@@ -518,8 +518,6 @@ API int CadDisownLayer(int llink, int save) {
     return project() && save == RequestSave ? saveProjectLayer(*l) : 1;
 }
 
-// Takes the layer out of the set window; on the single file the layer is deleted, on the
-// project system it stays in the project (saved first when asked).
 // The objects of a drawing file's first layer go into the layer (after its own, or in place of
 // them and their assemblies' layers), numbered on from its objects; the layers of their
 // assemblies come as new layers.
