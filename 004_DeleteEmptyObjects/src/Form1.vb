@@ -149,12 +149,12 @@ here:
 
     Private Function ListObjects() As Boolean
         Dim laylink As Integer
-        Dim xmlFnd As Boolean
+        Dim objFound As Boolean
         Dim objlink As Integer
         Dim objXMLstyle As String = ""
         Dim objname As String = ""
-        Dim laynameb As String = ""
-        Dim objScan As Boolean = False
+        Dim layName As String = ""
+        Dim usePrimScan As Boolean = False
 
         ' This widens the line style, text and material edit settings to ALL before the object
         ' scan.
@@ -169,33 +169,33 @@ here:
             ' and each is tested with PrimScan instead.
             Cad.GetXMLAttrstyle(objXMLstyle, "RPrimitiveCount")
             Cad.SetEditObj("** (R.PrimitiveCount = 0)")
-            objScan = False
+            usePrimScan = False
         Catch exp1 As ApiException
             Cad.SetEditObj("**")
-            objScan = True
+            usePrimScan = True
         End Try
 
-        xmlFnd = Cad.ObjectScan("E")
-        Do While xmlFnd = True
+        objFound = Cad.ObjectScan("E")
+        Do While objFound = True
             'Build the objects list
             objlink = Cad.GetCurObjLink()
             laylink = Cad.GetCurLayLink()
-            Cad.GetCurLayName(laynameb)
-            If objScan Then
+            Cad.GetCurLayName(layName)
+            If usePrimScan Then
                 ' With the full filter, an object counts as empty when PrimScan finds no primitive
                 ' in it.
                 If Not Cad.PrimScan("E") Then
                     Cad.GetCurObjName(objname)
-                    BuildScanList(laylink, laynameb, objlink, objname)
+                    BuildScanList(laylink, layName, objlink, objname)
                 End If
             Else
                 Cad.GetCurObjName(objname)
-                BuildScanList(laylink, laynameb, objlink, objname)
+                BuildScanList(laylink, layName, objlink, objname)
             End If
-            xmlFnd = Cad.ObjectNext()
+            objFound = Cad.ObjectNext()
             objlink = Cad.GetCurObjLink()
             If CancelScanRequested Then
-                xmlFnd = False
+                objFound = False
             End If
         Loop
     End Function
@@ -209,7 +209,7 @@ here:
 
         Dim strLayName As String = lst_layers.SelectedItem.ToString
         Dim i As Integer
-        Dim linkCheckName As String
+        Dim objLayName As String
         Dim cnt As Integer = lst_objects.Items.Count
 
         i = 0
@@ -217,10 +217,10 @@ here:
         ' example, with layers A,B,A and A ignored: index 0 is removed, B moves to 0, i becomes 1,
         ' that A is removed, cnt is 1 and the loop ends.
         Do While i < cnt
-            linkCheckName = DirectCast(lst_objects.Items(i), ObjInfo).layName
+            objLayName = DirectCast(lst_objects.Items(i), ObjInfo).layName
 
             ' Objects are matched to the layer by name, not by link.
-            If linkCheckName = strLayName Then
+            If objLayName = strLayName Then
                 lst_objects.Items.Remove(lst_objects.Items.Item(i))
                 cnt = cnt - 1
             Else
@@ -274,7 +274,7 @@ here:
     Private Sub btn_deleteObjects_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_deleteObjects.Click
         Dim strLayName As String = ""
         Dim strObjName As String = ""
-        Dim execDel As Boolean = True
+        Dim skipDelete As Boolean = True
         Dim scanList As Integer
         Dim CurLayLink As Integer
         Dim CurObjLink As Integer
@@ -287,7 +287,7 @@ here:
             CancelDelRequested = False
             scanList = 0
             Do While lst_objects.Items.Count > 0
-                execDel = False
+                skipDelete = False
                 CurLayLink = DirectCast(lst_objects.Items(scanList), ObjInfo).layLink
                 CurObjLink = DirectCast(lst_objects.Items(scanList), ObjInfo).objLink
                 ' This makes the stored links current, so the name lookups and DeleteObject below
@@ -303,13 +303,12 @@ here:
                     msg = msg & "Are you sure you wish to delete it?"
 
                     Dim myYesNo As MsgBoxResult = MsgBox(msg, MsgBoxStyle.YesNo + MsgBoxStyle.Information)
-                    ' execDel True means skip the delete. Answering No keeps the object, but it is
-                    ' still dropped from the list below.
+                    ' Answering No keeps the object, but it is still dropped from the list below.
                     If myYesNo = MsgBoxResult.No Then
-                        execDel = True
+                        skipDelete = True
                     End If
                 End If
-                If Not execDel Then
+                If Not skipDelete Then
                     Cad.DeleteObject(Cad.GetCurLayLink(), Cad.GetCurObjLink())
                 End If
                 ' scanList stays 0, so each pass reads the first entry and then removes it. The
