@@ -38,10 +38,10 @@ Public Class FMain
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         Dim i As Integer = 0
         Dim line As String = ""
-        Dim row As DialogResult
+        Dim result As DialogResult
         Try
-            row = OpenFileDialog1.ShowDialog
-            If row = DialogResult.Cancel Then Exit Sub
+            result = OpenFileDialog1.ShowDialog
+            If result = DialogResult.Cancel Then Exit Sub
             OpenProject = OpenFileDialog1.FileName
             ' Walks to the last "\" or "/", so cpj_dir keeps its trailing "\". "C:\P\x.cpj" gives
             ' "C:\P\".
@@ -208,8 +208,7 @@ Public Class FMain
             aliasQuery = CF.QAliasOpen(dbid, True, "*", Dravarel.MGDS.AliasName.Window)
             If aliasQuery <> -1 Then
                 CF.QAliasMoveLast(aliasQuery)
-                ' Success here is tested as -1.
-                If CF.QAliasMoveFirst(aliasQuery) = -1 Then
+                If CF.QAliasMoveFirst(aliasQuery) Then
                     Dim tnaliasNode As TreeNode
                     Dim ndx As Integer
                     Do
@@ -242,7 +241,7 @@ Public Class FMain
                         ' BuildWindowListWorker leaves the current directory inside the alias
                         ' folder, so step back out before the next alias.
                         ChDir("..")
-                    Loop While CF.QAliasMoveNext(aliasQuery) = -1
+                    Loop While CF.QAliasMoveNext(aliasQuery)
                 End If
             End If
         Catch ex As Exception
@@ -255,7 +254,7 @@ Public Class FMain
     Private Sub BuildWindowListWorker(ByVal dirName As String, _
             ByVal aliasNode As TreeNode, _
             ByVal level As Integer)
-        Dim ui64 As Long
+        Dim dirNum As Long
         Dim aryDirectory() As String
         Dim aryFolder() As TreeNode
         Dim myFolder As TreeNode
@@ -313,8 +312,8 @@ Public Class FMain
                 End If
                 myFile = Dir()
             Loop
-            For ui64 = 1 To dirIndex
-                BuildWindowListWorker(dirName & aryDirectory(ui64) & "\", aryFolder(ui64), level + 1)
+            For dirNum = 1 To dirIndex
+                BuildWindowListWorker(dirName & aryDirectory(dirNum) & "\", aryFolder(dirNum), level + 1)
                 ' Undo the ChDir the recursive call made into the subfolder.
                 ChDir("..")
             Next
@@ -329,22 +328,22 @@ Public Class FMain
     Public Sub ScanWndLayers(ByVal wndFile As String, _
                 ByVal wndNode As TreeNode)
         Dim itemString As String = ""
-        Dim resei As Integer
+        Dim rowIndex As Integer
         Dim layerName As String = ""
-        Dim layerLink As String = ""
+        Dim layerTag As String = ""
         Dim phase As String = ""
-        Dim reslnk As Integer = 0
+        Dim linkNumber As Integer = 0
         Dim wdwFileId As Integer = 0
         Try
             wdwFileId = CF.OpenWndFile(wndFile)
-            If CF.GetWndPhaseFirst(wdwFileId, reslnk, phase) Then
+            If CF.GetWndPhaseFirst(wdwFileId, linkNumber, phase) Then
                 Dim phaseNode As TreeNode
                 Dim count As Integer = 0
                 Do
                     count += 1
                     Try
-                        CF.GetLayerNameFromLink(projectDB, reslnk, layerName)
-                        itemString = layerName & ": #" & reslnk.ToString & ":" & phase
+                        CF.GetLayerNameFromLink(projectDB, linkNumber, layerName)
+                        itemString = layerName & ": #" & linkNumber.ToString & ":" & phase
                     Catch
                         itemString = "Layer not in database"
                     End Try
@@ -353,21 +352,21 @@ Public Class FMain
                     phaseNode.SelectedImageIndex = 3
                     ' Inserting at 0 lists phases in the reverse of the order they are read.
                     wndNode.Nodes.Insert(0, phaseNode)
-                    layerLink = "L" & reslnk.ToString
+                    layerTag = "L" & linkNumber.ToString
                     ' Marks only the first row with this tag as referenced, using the layer icon
                     ' at index 2.
-                    For resei = 0 To layerList.Items.Count - 1
-                        If layerList.Items(resei).Tag = layerLink Then
-                            layerList.Items(resei).ImageIndex = 2
-                            layerList.Items(resei).SubItems.Item(2).Text = "Yes"
+                    For rowIndex = 0 To layerList.Items.Count - 1
+                        If layerList.Items(rowIndex).Tag = layerTag Then
+                            layerList.Items(rowIndex).ImageIndex = 2
+                            layerList.Items(rowIndex).SubItems.Item(2).Text = "Yes"
                             Exit For
                         End If
                     Next
-                    reslnk = 0
+                    linkNumber = 0
                     phase = ""
                     layerName = ""
                     itemString = ""
-                Loop While CF.GetWndPhaseNext(wdwFileId, reslnk, phase)
+                Loop While CF.GetWndPhaseNext(wdwFileId, linkNumber, phase)
             End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Layer Manager")
@@ -423,7 +422,7 @@ Public Class FMain
             Dim lyritm As ListViewItem
             Dim qryLnk As Integer
             Dim newName As String
-            Dim folder As String
+            Dim oldName As String
             Dim delCnt As Integer = 0
             Dim delLst() As Integer
             Dim ndx As Integer
@@ -446,9 +445,9 @@ Public Class FMain
                         ' The link number column (sub-item 4) is also the layer's file name. Link
                         ' 12 in folder alias_dir turns 12.LYR into 12._YR, so it is renamed, not
                         ' deleted.
-                        folder = lyritm.SubItems(4).Text & ".LYR"
+                        oldName = lyritm.SubItems(4).Text & ".LYR"
                         newName = lyritm.SubItems(4).Text & "._YR"
-                        Rename(folder, newName)
+                        Rename(oldName, newName)
                         delCnt = delCnt + 1
                         ReDim Preserve delLst(delCnt)
                         delLst(delCnt - 1) = linkNum
@@ -506,11 +505,9 @@ Public Class FMain
 
     Private Sub MenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem9.Click
         Dim listCount As Integer
-        Dim lyritm As ListViewItem
         Dim lyri As Integer
         listCount = layerList.Items.Count
         For lyri = 0 To listCount - 1
-            lyritm = layerList.Items(lyri)
             layerList.Items.Item(lyri).Selected = False
         Next
         MenuItem8.Enabled = False
