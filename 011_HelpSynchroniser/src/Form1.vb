@@ -53,11 +53,9 @@ Public Class Form1
 
     Private Sub DoContextHelp(ByVal commandId As Integer)
 
-        Dim rc As Long
-
         Try
             ' commandId is the help context number, so it must match the context map in the .chm.
-            rc = HTMLHelp(0, helpFile, HH_HELP_CONTEXT, commandId)
+            HTMLHelp(0, helpFile, HH_HELP_CONTEXT, commandId)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -67,31 +65,29 @@ Public Class Form1
     Private Sub FindHelpFile()
 
         Dim keyname As String
-        Dim s As String
+        Dim fileType As String
         Dim p As Integer
         Dim i As Integer
-        Dim l() As String
-        Dim d As String
+        Dim openCommand As String
         Dim key As RegistryKey
 
         keyname = "Software\Classes\.MAN"
         ' The default value of .MAN names the file type whose open command holds the program path;
         ' a missing key leaves key Nothing and the next call throws.
         key = Registry.LocalMachine.OpenSubKey(keyname, False)
-        l = key.GetValueNames
-        s = key.GetValue("")
+        fileType = key.GetValue("")
         key.Close()
 
-        keyname = s + "\shell\open\command"
+        keyname = fileType + "\shell\open\command"
         key = Registry.ClassesRoot.OpenSubKey(keyname, False)
-        d = key.GetValue("")
+        openCommand = key.GetValue("")
         key.Close()
 
         ' Keeps the path up to the dot of ".exe" and appends "chm", e.g. "C:\App\app.exe" %1 gives
         ' "C:\App\app.chm; without ".exe", helpFile stays unset.
-        p = InStr(1, d, ".exe", CompareMethod.Text)
+        p = InStr(1, openCommand, ".exe", CompareMethod.Text)
         If p > 0 Then
-            helpFile = Mid(d, 1, p)
+            helpFile = Mid(openCommand, 1, p)
             helpFile = helpFile + "chm"
             'strip out extra " if there
             i = InStr(1, helpFile, Chr(34))
