@@ -27,7 +27,7 @@ Public Class Form2
 
             Dim printName As String = ""
             Dim paper As String = ""
-            Dim b As String = ""
+            Dim colour As String = ""
 
             'Printer Setup
             Cad.GetPrinterSetup("printername", printName)
@@ -38,11 +38,11 @@ Public Class Form2
             If paper = "" Then paper = "Not known"
             Me.Label2.Text = "Paper size: " & paper
 
-            Cad.GetPrinterSetup("colour", b)
-            Console.WriteLine(b)
+            Cad.GetPrinterSetup("colour", colour)
+            Console.WriteLine(colour)
             ' Any answer other than "colour", including an empty one, selects black and white.
             ' Setting Checked also runs ChkMono_CheckedChanged.
-            If b = "colour" Then
+            If colour = "colour" Then
                 Me.ChkMono.Checked = False
                 plotMono = False
             Else
