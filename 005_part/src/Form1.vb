@@ -117,7 +117,7 @@ Public Class Form1
 				' Matching is by substring in this order, so any subkey containing Toolbar is
 				' taken first. The name must start with en, and the en\TB key is then exported.
 				For Each subN In subKey.GetSubKeyNames()
-					subName = subN.ToString
+					subName = subN
 					If InStr(1, subName, "Toolbar", CompareMethod.Text) Then
 						Call ExportTbars("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sProduct & " " & sVersion & "\" & subName, TempReg)
 					ElseIf InStr(1, subName, "UserBarIDs", CompareMethod.Text) Then
@@ -225,7 +225,7 @@ Public Class Form1
 			objLogFile.Flush()
 			objLogFile.Close()
 		Catch sysError As Exception
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 			objLogFile.WriteLine(sysError.Message)
 			objLogFile.Flush()
@@ -265,7 +265,7 @@ Public Class Form1
 			objLogFile.Flush()
 			objLogFile.Close()
 		Catch sysError As Exception
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 			objLogFile.WriteLine(sysError.Message)
 			objLogFile.Flush()
@@ -305,7 +305,7 @@ Public Class Form1
 			objLogFile.Flush()
 			objLogFile.Close()
 		Catch sysError As Exception
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 			objLogFile.WriteLine(sysError.Message)
 			objLogFile.Flush()
@@ -331,7 +331,7 @@ Public Class Form1
 			objFile = System.IO.File.OpenText(sOutFile)
 			objNewFile = System.IO.File.AppendText(RegFile)
 		Catch sysError As FileNotFoundException
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 			objLogFile.WriteLine(sysError.Message)
 			objLogFile.Flush()
@@ -356,7 +356,7 @@ Public Class Form1
 			objLogFile.Flush()
 			objLogFile.Close()
 		Catch sysError As Exception
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 			objLogFile.WriteLine(sysError.Message)
 			objLogFile.Flush()
@@ -374,7 +374,7 @@ Public Class Form1
 		Dim objFileOut As StreamWriter
 		Dim nextLine As String
 		Dim objFile As StreamReader
-		Dim reply As String
+		Dim prompt As String
 		Dim KeyPath As String
 		Dim Product As String
 		Dim FilePath As String
@@ -409,8 +409,8 @@ Public Class Form1
 				' reused for later files. Answering Yes keeps ignoreDiff False and moves on to the
 				' next header, so the file is imported unchanged into the product it names.
 				If ignoreDiff = False Then
-					reply = "Import" & vbCrLf & "Data in the saved registry files is for " & Product & "." & vbCrLf & "This differs from your selected Product/Version" & vbCrLf & "Do you wish to import the settings into " & Product & " ?"
-					rtn = MsgBox(reply, MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing)
+					prompt = "Import" & vbCrLf & "Data in the saved registry files is for " & Product & "." & vbCrLf & "This differs from your selected Product/Version" & vbCrLf & "Do you wish to import the settings into " & Product & " ?"
+					rtn = MsgBox(prompt, MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing)
 					If rtn = MsgBoxResult.No Then
 						ignoreDiff = True
 					Else
@@ -419,8 +419,8 @@ Public Class Form1
 				End If
 				If ignoreDiff Then
 					If modifyFile = False Then
-						reply = "Importing " & vbCrLf & sInFile & vbCrLf & "Do you wish to modify this registry file" & vbCrLf & "to suit the selected product/version?"
-						rtn = MsgBox(reply, MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing)
+						prompt = "Importing " & vbCrLf & sInFile & vbCrLf & "Do you wish to modify this registry file" & vbCrLf & "to suit the selected product/version?"
+						rtn = MsgBox(prompt, MsgBoxStyle.Question + MsgBoxStyle.YesNo, Nothing)
 					Else
 						rtn = MsgBoxResult.Yes
 					End If
@@ -595,15 +595,15 @@ Public Class Form1
 			Try
 				Dim sName, s As String
 				For Each s In objReg.GetSubKeyNames()
-					sName = s.ToString
+					sName = s
 					If InStr(1, sName, "Toolbar", CompareMethod.Text) Then
-						objReg.DeleteSubKey(s.ToString)
+						objReg.DeleteSubKey(s)
 					ElseIf InStr(1, sName, "UserBarIDs", CompareMethod.Text) Then
-						objReg.DeleteSubKey(s.ToString)
+						objReg.DeleteSubKey(s)
 					ElseIf InStr(1, sName, "ButtonInfo", CompareMethod.Text) Then
-						objReg.DeleteSubKey(s.ToString)
+						objReg.DeleteSubKey(s)
 					ElseIf InStr(1, sName, "FlyoutIDs", CompareMethod.Text) Then
-						objReg.DeleteSubKey(s.ToString)
+						objReg.DeleteSubKey(s)
 					End If
 				Next
 			Catch
@@ -622,7 +622,7 @@ Public Class Form1
 		objLogFile.Close()
 	End Sub
 	Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		Dim ActiveVer As String = ""
+		Dim activeTitle As String = ""
 		Dim oConv As New Conversation
 		Try
 			Dim i As Integer
@@ -632,7 +632,7 @@ Public Class Form1
 			Dim ProductKey As RegistryKey = Registry.CurrentUser.OpenSubKey(sKeypath, False)
 			Dim key, k As String
 			For Each k In ProductKey.GetSubKeyNames()
-				key = k.ToString
+				key = k
 				If InStr(1, key, "MicroGDS", CompareMethod.Text) Then
 					Combo1.Items.Add(key)
 				End If
@@ -656,14 +656,14 @@ Public Class Form1
 				Exit Sub
 			End If
 			Call Cad.GetSystemType(majVer, minVer)
-			Call Cad.GetTitle(ActiveVer)
-			If InStr(ActiveVer, "MicroGDS Pro") Then
+			Call Cad.GetTitle(activeTitle)
+			If InStr(activeTitle, "MicroGDS Pro") Then
 				sActiveProduct = "MicroGDS Pro"
-			ElseIf InStr(ActiveVer, "MicroGDS Plus") Then
+			ElseIf InStr(activeTitle, "MicroGDS Plus") Then
 				sActiveProduct = "MicroGDS Plus"
-			ElseIf Mid(ActiveVer, 1, 18) = "MicroGDS Compact3D" Then
+			ElseIf Mid(activeTitle, 1, 18) = "MicroGDS Compact3D" Then
 				sActiveProduct = "MicroGDS Compact3D"
-			ElseIf Mid(ActiveVer, 1, 16) = "MicroGDS Compact" Then
+			ElseIf Mid(activeTitle, 1, 16) = "MicroGDS Compact" Then
 				sActiveProduct = "MicroGDS Compact"
 			End If
 			oConv.Stop()
@@ -676,17 +676,17 @@ Public Class Form1
 			For i = 0 To Combo1.Items.Count - 1
 				Combo1.SelectedIndex = i
 				sKey = RTrim(Combo1.SelectedItem.ToString)
-				If LCase(RTrim(Combo1.SelectedItem.ToString)) = LCase(sActiveProduct) Then
+				If LCase(sKey) = LCase(sActiveProduct) Then
 					StatusBarPanel1.Text = "Status: Active product is " & sActiveProduct
 					Exit For
 				End If
 			Next
 		Catch sysError As ApiException
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: API Error"
 			oConv.Stop()
 		Catch sysError As Exception
-			MsgBox(sysError.Message, 0 & 48)
+			MsgBox(sysError.Message, MsgBoxStyle.Exclamation)
 			StatusBarPanel1.Text = "Status: Visual Studio.net Error"
 		Finally
 			doEvents = True

@@ -656,7 +656,7 @@ Module mExportPrefs
     End Sub
     Public Sub SaveNudgeValues()
         Dim ac As New Dravarel.MGDS.Conversation
-        Dim batchCreated As Boolean
+        Dim manFileCreated As Boolean
         Dim logs As StreamWriter = File.AppendText(logFile)
         Try
             ac.Start()
@@ -668,7 +668,7 @@ Module mExportPrefs
             Catch ex As Dravarel.MGDS.ApiException
                 If ex.ErrorOccurred(Dravarel.MGDS.AppErrorType.MGDS, Dravarel.MGDS.AppError.RequiresDocument) Then
                     Cad.CreateMANFile()
-                    batchCreated = True
+                    manFileCreated = True
                     Cad.GetPrefNudgeMoveBy(PrefNudgeBy1, PrefNudgeBy2)
 
                 End If
@@ -680,9 +680,9 @@ Module mExportPrefs
 
             ' The close runs only when this method created the MAN file above; the file is closed
             ' without saving.
-            If batchCreated Then
+            If manFileCreated Then
                 Cad.CloseFile(Dravarel.MGDS.Save.DoNotSave)
-                batchCreated = False
+                manFileCreated = False
             End If
 
             Dim prefs As StreamWriter = File.AppendText(PrefsFile)
@@ -774,10 +774,10 @@ Module mExportPrefs
                     vf = Cad.GetPrefViewControl(index)
                     ' Bits 1, 2, 4 and 8 of the visibility value become four 0/1 fields. A value
                     ' of 5 for button 3 gives "Button3,1,0,1,0".
-                    If (vf And 1) Then ViewButton(1) = 1
-                    If (vf And 2) Then ViewButton(2) = 1
-                    If (vf And 4) Then ViewButton(3) = 1
-                    If (vf And 8) Then ViewButton(4) = 1
+                    If (vf And ButtonVis.Wnd2D) Then ViewButton(1) = 1
+                    If (vf And ButtonVis.Wnd3D) Then ViewButton(2) = 1
+                    If (vf And ButtonVis.Nav2D) Then ViewButton(3) = 1
+                    If (vf And ButtonVis.Nav3D) Then ViewButton(4) = 1
                     prefs.WriteLine("Button" & index & "," & ViewButton(1) & "," _
                       & ViewButton(2) & "," & ViewButton(3) & "," & ViewButton(4))
                 Catch ex As Exception

@@ -89,8 +89,8 @@ Module mGlobals
 	Public ViewButton(4) As Integer
 	Public Const MenuControl_StandardView As PrefViewControl = PrefViewControl.Toggle2D3D
 	Public Const ButtonVis_None As ButtonVis = ButtonVis.None
-	Public Const ButtonVis_StandardView As ButtonVis = ButtonVis.Wnd2D
-	Public Const ButtonVis_StandardWeb As ButtonVis = ButtonVis.Wnd3D
-	Public Const ButtonVis_StandardMiscField As ButtonVis = ButtonVis.Nav2D
-	Public Const ButtonVis_StandardFileStatus As ButtonVis = ButtonVis.Nav3D
+	Public Const ButtonVis_Wnd2D As ButtonVis = ButtonVis.Wnd2D
+	Public Const ButtonVis_Wnd3D As ButtonVis = ButtonVis.Wnd3D
+	Public Const ButtonVis_Nav2D As ButtonVis = ButtonVis.Nav2D
+	Public Const ButtonVis_Nav3D As ButtonVis = ButtonVis.Nav3D
 End Module

@@ -170,12 +170,12 @@ Friend Module mImportPrefs
 		
 		Dim sTemp As String
 		Dim lNum As Integer
-		Dim lFill As Integer
-		Dim lHigh As Integer
-		Dim lLight As Integer
-		Dim lGuideStyle As Integer
-		Dim lGuideOpt1 As Integer
-		Dim lGuideOpt2 As Integer
+		Dim lColIndex As Integer
+		Dim lRed As Integer
+		Dim lWidth As Integer
+		Dim lGreen As Integer
+		Dim lBlue As Integer
+		Dim lAlpha As Integer
 		Dim sString As String
 		Dim oConv As Conversation
 		Dim oLogWrite As System.IO.StreamWriter
@@ -259,17 +259,17 @@ Friend Module mImportPrefs
 						
 						Input(1, gPattern)
 						Input(1, sTemp)
-						Input(1, lLight)
+						Input(1, lWidth)
 						Input(1, sTemp)
-						Input(1, lFill)
+						Input(1, lColIndex)
 						Input(1, sTemp)
-						Input(1, lHigh)
+						Input(1, lRed)
 						Input(1, sTemp)
-						Input(1, lGuideStyle)
+						Input(1, lGreen)
 						Input(1, sTemp)
-						Input(1, lGuideOpt1)
+						Input(1, lBlue)
 						Input(1, sTemp)
-						Input(1, lGuideOpt2)
+						Input(1, lAlpha)
 						Input(1, sTemp)
 						
 						Input(1, PrefSnapCycle)
@@ -303,7 +303,7 @@ Friend Module mImportPrefs
 				If numPrefGuides > 0 Then
 					Cad.PrefGuides(numPrefGuides, PrefGuides)
 				End If
-				Cad.PrefGuideStyle(gPattern, lLight, lFill, lHigh, lGuideStyle, lGuideOpt1, lGuideOpt2)
+				Cad.PrefGuideStyle(gPattern, lWidth, lColIndex, lRed, lGreen, lBlue, lAlpha)
 				Cad.PrefSnapCycle(PrefSnapCycle)
 			End If
 			
@@ -917,7 +917,7 @@ Friend Module mImportPrefs
 				Cad.PrefRemoveTemplate(Old_Template_Names(Template_Int))
 			Next Template_Int
 			
-			' Add all templates except the entry denoted by the preferences file.
+			' Add every template listed in the preferences file.
 			
 			For Template_Int = 1 To Num_Of_Templates
 				Cad.PrefAddTemplate(PrefTemplateName(Template_Int), PrefTemplateFile(Template_Int))
@@ -1127,16 +1127,16 @@ Friend Module mImportPrefs
 							' the remaining controls are still processed.
 							Cad.PrefViewControl(lInd, ButtonVis_None)
 							If ViewButton(1) = 1 Then
-								vis = ButtonVis_StandardView
+								vis = ButtonVis_Wnd2D
 							End If
 							If ViewButton(2) = 1 Then
-								vis = vis + ButtonVis_StandardWeb
+								vis = vis + ButtonVis_Wnd3D
 							End If
 							If ViewButton(3) = 1 Then
-								vis = vis + ButtonVis_StandardMiscField
+								vis = vis + ButtonVis_Nav2D
 							End If
 							If ViewButton(4) = 1 Then
-								vis = vis + ButtonVis_StandardFileStatus
+								vis = vis + ButtonVis_Nav3D
 							End If
 							Cad.PrefViewControl(lInd, vis)
 						Catch oErr As Exception
