@@ -68,26 +68,26 @@ Partial Class Form1
         browseDirectory = GetSetting(System.Reflection.Assembly.GetExecutingAssembly().GetName().Name, "Settings", "BrowseDirectory", appPath)
 
         Dim man As RegistryKey
-        Dim ext As String
+        Dim progId As String
 
         ' Get machine-specific registry entry for MicroGDS file-extension linkage
         man = Registry.LocalMachine.OpenSubKey("Software\Classes\.MAN", False)
-        ext = ""
+        progId = ""
         If Not man Is Nothing Then
             ' Passing Nothing to GetValue reads the key's default value, which holds the ProgID
             ' that the version is taken from.
-            ext = CStr(man.GetValue(Nothing))
+            progId = CStr(man.GetValue(Nothing))
             man.Close()
         End If
 
         ' Deduce MicroGDS binary version
-        If InStr(ext, ".") = 12 Then
+        If InStr(progId, ".") = 12 Then
             ' A dot at position 12 means a two-digit major version: if characters 9 to 11 are
             ' "100", the text becomes "10.0". Otherwise characters 9 and 10, such as "80", become
             ' "8.0".
-            mgds_version.Text = Mid(ext, 9, 2) & "." & Mid(ext, 11, 1)
+            mgds_version.Text = Mid(progId, 9, 2) & "." & Mid(progId, 11, 1)
         Else
-            mgds_version.Text = Mid(ext, 9, 1) & "." & Mid(ext, 10, 1)
+            mgds_version.Text = Mid(progId, 9, 1) & "." & Mid(progId, 10, 1)
         End If
 
         ' Find MicroGDS DTD location
@@ -212,18 +212,18 @@ Partial Class Form1
 
     Private Sub btn_ok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_ok.Click
         Dim annotate As String, generate As String
-        Dim version As String, link As String
+        Dim version As String, stylePrefix As String
 
         ' Convert the version number
         version = mgds_version.Text.Replace(".", "")
 
         ' An empty prefix selects annotate.xsl, while "topo-" and "itn-" select topo-annotate.xsl
         ' and itn-annotate.xsl.
-        link = ""
+        stylePrefix = ""
         If RadioTopological.Checked Then
-            link = "topo-"
+            stylePrefix = "topo-"
         ElseIf RadioTransport.Checked Then
-            link = "itn-"
+            stylePrefix = "itn-"
         End If
 
         ' Stop user doing anything concurrently
@@ -236,7 +236,7 @@ Partial Class Form1
         Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
 
         ' First pass: annotate the GML
-        annotate = appPath & link & "annotate.xsl"
+        annotate = appPath & stylePrefix & "annotate.xsl"
         ' Every argument is wrapped in double quotes, so quotes are stripped from user paths to
         ' keep the argument boundaries intact. The order is input, stylesheet, output.
         If xslt("Annotate", """" & txt_input.Text.Replace("""", "") & """ """ & annotate & """ """ & temporaryFile & """") Then
