@@ -134,8 +134,6 @@ Module GDSTRAN1
 
 
     Public Sub check_for_style_table()
-        Dim d_msg As Integer
-        Dim e_msg As String
         Dim errInfo As System.Exception
         Try
             'Check the style table name in the MAN file
@@ -143,9 +141,7 @@ Module GDSTRAN1
             If Len(style_filename) > 0 Then
                 msgboxStatus = MsgBox("You currently have the following style table loaded" & Chr(13) & style_filename & Chr(13) & "Do you wish to use this table?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "GDS Transfer")
 
-                d_msg = 1
-                e_msg = "Style file " & style_filename & " detected"
-                debug_msg(d_msg, e_msg)
+                debug_msg(1, "Style file " & style_filename & " detected")
 
                 If msgboxStatus = MsgBoxResult.Yes Then
                     Exit Sub
@@ -154,9 +150,7 @@ Module GDSTRAN1
                 Cad.UnloadStyleTable()
 
             Else
-                d_msg = 1
-                e_msg = "No style file loaded in MicroGDS"
-                debug_msg(d_msg, e_msg)
+                debug_msg(1, "No style file loaded in MicroGDS")
                 Cad.Prompt("Select Style Mapping Table or Cancel for None")
             End If
 
@@ -173,25 +167,17 @@ Module GDSTRAN1
 
             style_filename = GDSTRAN.StatusForm.DefInstance.SelectTDF.FileName
 
-            d_msg = 1
-            e_msg = "Loading style file " & style_filename
-            debug_msg(d_msg, e_msg)
+            debug_msg(1, "Loading style file " & style_filename)
 
             Cad.LoadStyleTable(style_filename)
         Catch errInfo
-            d_msg = 1
-            e_msg = "Style file open dialog cancelled - no style file selected"
-            debug_msg(d_msg, e_msg)
+            debug_msg(1, "Style file open dialog cancelled - no style file selected")
         End Try
     End Sub
 
     Public Sub conversation_error()
-        Dim d_msg As Integer
-        Dim e_msg As String
 
-        d_msg = 0
-        e_msg = "Error in conversation with MicroGDS - aborting...."
-        debug_msg(d_msg, e_msg)
+        debug_msg(0, "Error in conversation with MicroGDS - aborting....")
 
         MsgBox("Error in conversation with MicroGDS - aborting....", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "GDS Transfer")
         transfer_abort("Conversation error")
@@ -221,7 +207,7 @@ Module GDSTRAN1
 
         upper_buffer = UCase(buffer)
 
-        'trim the file name of non-alphanumeric characters
+        'upper-case the name and replace each character that is not an ASCII letter or digit with _
         fixed = ""
         For i = 1 To Len(upper_buffer)
             c = Asc(Mid(upper_buffer, i, 1))
@@ -234,7 +220,6 @@ Module GDSTRAN1
     End Sub
 
     Public Sub gdstran_Main()
-        Dim d_msg As Integer
         Dim e_msg As String
 
         'General
@@ -298,9 +283,7 @@ Module GDSTRAN1
                 Case Sys.CadSingle
 
                     If Not For_Import And Not openBif Then
-                        d_msg = 1
-                        e_msg = "You have not selected a MicroGDS project, cannot export a MAN file to TDF."
-                        debug_msg(d_msg, e_msg)
+                        debug_msg(1, "You have not selected a MicroGDS project, cannot export a MAN file to TDF.")
                         Exit Sub
                     End If
 
@@ -309,9 +292,7 @@ Module GDSTRAN1
                 Case Sys.CadNoDocument 'No MicroGDS project
 
                     If Not For_Import And Not openBif Then
-                        d_msg = 1
-                        e_msg = "You have not selected a MicroGDS project."
-                        debug_msg(d_msg, e_msg)
+                        debug_msg(1, "You have not selected a MicroGDS project.")
                         Exit Sub
                     Else
                         Cad.CreateMANFile()
@@ -322,9 +303,7 @@ Module GDSTRAN1
 
             'Mnemonics L*DF should be checked/defined
             If For_Import = True And project_file = "" Then
-                d_msg = 1
-                e_msg = "You have not selected a MicroGDS project, Importing into MAN file"
-                debug_msg(d_msg, e_msg)
+                debug_msg(1, "You have not selected a MicroGDS project, Importing into MAN file")
                 project_file = "an unsaved MAN file"
             End If
 
@@ -351,29 +330,21 @@ Module GDSTRAN1
         End Try
 
         If For_Import Then
-            d_msg = 1
-            e_msg = "Initialised for import into " & project_file
-            debug_msg(d_msg, e_msg)
+            debug_msg(1, "Initialised for import into " & project_file)
             GDSTRAN.StatusForm.DefInstance.Text = "GDS Transfer - Import"
             Call GDSTRAN.IMPORT.Import_Data()
 
         ElseIf openBif Then
-            d_msg = 1
-            e_msg = "Initialised for import into " & project_file
-            debug_msg(d_msg, e_msg)
+            debug_msg(1, "Initialised for import into " & project_file)
             GDSTRAN.IMPORT.open_BifFile()
         Else
-            d_msg = 1
-            e_msg = "Initialised for export from project " & project_file
-            debug_msg(d_msg, e_msg)
+            debug_msg(1, "Initialised for export from project " & project_file)
 
             GDSTRAN.StatusForm.DefInstance.Text = "GDS Transfer - Export"
             GDSTRAN.EXPORT.export_data()
         End If
 
-        d_msg = 1
-        e_msg = "Transfer session completed"
-        debug_msg(d_msg, e_msg)
+        debug_msg(1, "Transfer session completed")
     End Sub
 
     Public Sub transfer_abort(ByVal errMsg As String)

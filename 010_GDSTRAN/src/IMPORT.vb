@@ -1,7 +1,7 @@
 Imports Dravarel.MGDS
 
 ''' <summary>
-''' The globals cifScan, assemblyOrigin, assemblyLink, objALink, m, memberLink and refObj carry
+''' The globals cifScan, assemblyOrigin, assemblyLink, objALink, highest_ref_id, memberLink and refObj carry
 ''' state between read_CIF and FindMember for the CIF file being read.
 ''' </summary>
 Module IMPORT
@@ -9,7 +9,7 @@ Module IMPORT
     Friend assemblyOrigin As Boolean = False
     Friend assemblyLink As Int32
     Friend objALink As Int32
-    Friend m As Int32
+    Friend highest_ref_id As Int32
     Friend memberLink() As Cad.ObjPair
     Friend refObj As Cad.Vector
     ''' <summary>
@@ -98,7 +98,7 @@ Module IMPORT
         Dim scale As Double
         Dim corner As Cad.Vector
         Dim photo_scale As Cad.Vector
-        Dim font_name As String = ""
+        Dim source_fixed_name As String = ""
         Dim rotn As Double
 
         For i = 0 To xmultiplot_list_count - 1
@@ -145,23 +145,23 @@ Module IMPORT
 
                 Dim tt As Cad.DblExtent
                 If xmp_window_list(t).source_window_name <> "" Then
-                    ' font_name receives the source window's fixed name, which becomes the window
+                    ' source_fixed_name receives the source window's fixed name, which becomes the window
                     ' file on Classic or the window name the photo shows.
-                    find_source_window(xmp_window_list(t).source_window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
+                    find_source_window(xmp_window_list(t).source_window_name, source_fixed_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
                     rotn = atan2(xmp_window_list(t).source_rotation(1), xmp_window_list(t).source_rotation(0))
 
                     If mgds_sys = Sys.CadMulti Then
-                        pathM = w_alias_dir & font_name & ".WND"
+                        pathM = w_alias_dir & source_fixed_name & ".WND"
                     Else
-                        pathM = font_name
+                        pathM = source_fixed_name
                     End If
                 Else
-                    find_source_window(xmp_window_list(t).window_name, font_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
+                    find_source_window(xmp_window_list(t).window_name, source_fixed_name, tt.x1, tt.y1, tt.x2, tt.y2, t)
 
                     If mgds_sys = Sys.CadMulti Then
-                        pathM = w_alias_dir & font_name & ".WND"
+                        pathM = w_alias_dir & source_fixed_name & ".WND"
                     Else
-                        pathM = font_name
+                        pathM = source_fixed_name
                     End If
                 End If
 
@@ -193,7 +193,6 @@ Module IMPORT
     Sub build_windows()
         Dim i, j, k, s, lay_link, pen As Integer
         Dim incl_excl As String
-        Dim font_name As String
         Dim stat As PhStat
 
         For i = 0 To window_list_count - 1
@@ -384,7 +383,7 @@ Module IMPORT
     End Sub
     ''' <summary>
     ''' The loop does not stop at a match, so the last matching entry wins. With no match, the ByRef
-    ''' outputs keep the caller's values, including font_name from the previous photo.
+    ''' outputs keep the caller's values, including source_fixed_name from the previous photo.
     ''' </summary>
     Sub find_source_window(ByRef window As String, ByRef fixed_name As String, ByRef xl As Double, ByRef yl As Double, ByRef xh As Double, ByRef yh As Double, ByVal t As Integer)
         Dim i As Integer
@@ -424,13 +423,11 @@ Module IMPORT
             .alias_list.Items.Clear()
             .alias_list.Text = ""
 
-            ' Alias type 2 lists the window aliases here, and type 1 below lists the layer
-            ' aliases.
-            list_type = CF.QAliasOpen(project_link, True, "*", 2)
+            list_type = CF.QAliasOpen(project_link, True, "*", Dravarel.MGDS.AliasName.Window)
             If CF.QAliasHasCurrentRecord(list_type) Then
                 Do
                     CF.QAliasGetName(list_type, aliasName)
-                    CF.DBAliasDeref(project_link, aliasName, 2, window_alias_path, abs_path)
+                    CF.DBAliasDeref(project_link, aliasName, Dravarel.MGDS.AliasName.Window, window_alias_path, abs_path)
                     .alias_list.Items.Add(aliasName)
                 Loop While CF.QAliasMoveNext(list_type)
             End If
@@ -444,7 +441,7 @@ Module IMPORT
         ' The selected alias comes back through the shared aliasName. The listing loop also writes
         ' aliasName, so it holds the last listed name unless the dialog changes it.
         w_alias_name = aliasName
-        CF.DBAliasDeref(project_link, w_alias_name, 2, window_alias_path, abs_path)
+        CF.DBAliasDeref(project_link, w_alias_name, Dravarel.MGDS.AliasName.Window, window_alias_path, abs_path)
         CF.DBMakeAbsolute(project_link, abs_path, w_alias_dir)
         ' The trailing backslash lets window names be appended directly, as in w_alias_dir & name
         ' & ".WND".
@@ -460,11 +457,11 @@ Module IMPORT
             .alias_list.Text = ""
             aliasName = ""
 
-            list_type = CF.QAliasOpen(project_link, True, "*", 1)
+            list_type = CF.QAliasOpen(project_link, True, "*", Dravarel.MGDS.AliasName.Layer)
             If CF.QAliasHasCurrentRecord(list_type) Then
                 Do
                     CF.QAliasGetName(list_type, aliasName)
-                    CF.DBAliasDeref(project_link, aliasName, 1, window_alias_path, abs_path)
+                    CF.DBAliasDeref(project_link, aliasName, Dravarel.MGDS.AliasName.Layer, window_alias_path, abs_path)
                     .alias_list.Items.Add(aliasName)
                 Loop While CF.QAliasMoveNext(list_type)
             End If
@@ -606,7 +603,7 @@ Module IMPORT
             tempWndStatus = True
         End If
 
-        ' Name the temp window for Cad.
+        ' Read the temp window's name (used to delete it later).
         Cad.GetSetWndName(link_name)
 
         ' ensure that the temporary window is in the correct format
@@ -880,11 +877,11 @@ Module IMPORT
             ' Ensure the FindMember() func. will only perform a scan once.
             cifScan = False
 
-            ' m is a global variable that stores the highest ref id
-            m = 0
+            ' highest_ref_id is a global variable that stores the highest ref id
+            highest_ref_id = 0
             ' memberLink restarts with slot 0 only, and FindMember grows it to the highest
             ' reference id it finds.
-            ReDim memberLink(m)
+            ReDim memberLink(highest_ref_id)
 
             Do While sr.Peek() >= 0
                 l = sr.ReadLine()
@@ -1046,7 +1043,7 @@ Module IMPORT
     ''' <summary>
     ''' The first call after cifScan is cleared scans the objects and indexes them by their
     ''' R*BIFReferenceID value, so memberLink(id) holds that object's layer and object link.
-    ''' memberID must not exceed m, the highest id seen. Ids not seen keep zero links.
+    ''' memberID must not exceed highest_ref_id, the highest id seen. Ids not seen keep zero links.
     ''' </summary>
     Sub FindMember(ByVal memberID As Int32, ByVal n As Int32)
         Dim refString As String = ""
@@ -1059,14 +1056,14 @@ Module IMPORT
                         refString = ""
                     End Try
                     If refString <> "" Then
-                        If CInt(refString) > m Then
+                        If CInt(refString) > highest_ref_id Then
                             ' Preserve keeps links already stored when a higher id enlarges the
                             ' array. For example, ids 3 then 9 give an upper bound of 9, and slot
                             ' 3 is kept.
                             ReDim Preserve memberLink(refString)
-                            m = CInt(refString)
+                            highest_ref_id = CInt(refString)
                         End If
-                        ' the links are then put into memberLink(memberID)
+                        ' the links are then put into memberLink(refString), indexed by the object's ref id
                         memberLink(refString).llink = Cad.GetCurLayLink
                         memberLink(refString).vlink = Cad.GetCurObjLink
                     End If
@@ -1102,7 +1099,7 @@ Module IMPORT
         Dim c As Dravarel.MGDS.Conversation
         Dim list_type, chk_list_type, layLink As Int32
         Dim link_name As String = ""
-        Dim bif_dir As String = ""
+        Dim bif_file_name As String = ""
         Dim fgb_name As String = ""
         Dim tdf_name As String
         Dim canvasStatus As Boolean
@@ -1129,7 +1126,7 @@ Module IMPORT
         td_path = StatusForm.DefInstance.SelectTDF.FileName
 
         If (LCase(Mid(td_path, InStrRev(td_path, ".") + 1)) = "bif") Then
-            bif_dir = Mid(td_path, InStrRev(Replace(td_path, "/", "\"), "\") + 1)
+            bif_file_name = Mid(td_path, InStrRev(Replace(td_path, "/", "\"), "\") + 1)
             debug_msg(1, "Selected BIF file " & td_path)
         End If
 
@@ -1144,7 +1141,7 @@ Module IMPORT
 
         ReDim drawing_list(0)
         ' The drawing name is the file name up to its first dot, so "plan.v2.bif" gives "plan".
-        drawing_list(0).drawing_name = Mid(bif_dir, 1, InStr(bif_dir, ".") - 1)
+        drawing_list(0).drawing_name = Mid(bif_file_name, 1, InStr(bif_file_name, ".") - 1)
         drawing_list(0).pathname = td_path
 
         c = New Dravarel.MGDS.Conversation()
@@ -1160,7 +1157,7 @@ Module IMPORT
                 tempWndStatus = True
             End If
 
-            ' Name the temp window for Cad.
+            ' Read the temp window's name.
             Cad.GetSetWndName(link_name)
 
 
