@@ -20,7 +20,7 @@ Module Clouds
         Dim fp, p As Dravarel.MGDS.Cad.Vector
 
         Direction = False
-        Dim nn As Boolean = False
+        Dim afterUndo As Boolean = False
 
 
         Conversation = New Dravarel.MGDS.Conversation
@@ -30,7 +30,7 @@ Module Clouds
             ' Get first point of revision cloud.
 
             Dravarel.MGDS.Cad.SetCursorFromFile(My.Application.Info.DirectoryPath & "\revcloud_free.cur")
-            rc = MUtilities.Hit("Enter first cloud point", 0, fp)
+            rc = MUtilities.Hit("Enter first cloud point", Dravarel.MGDS.Snap.Nothing, fp)
             Dravarel.MGDS.Cad.MoveTo(fp)
 
             'Set start point of arc to first clicked point
@@ -38,7 +38,7 @@ Module Clouds
             np = 1
 
             ' This exit sits inside the Try, so Finally still stops the conversation.
-            If rc <> 1 Then
+            If rc <> Dravarel.MGDS.Snapped.Mouse Then
                 Exit Sub
             End If
 
@@ -54,8 +54,8 @@ Module Clouds
                     Do
                         rc = Dravarel.MGDS.Cad.RubberBandArc(p, answer, "Second cloud point, Esc To Cancel", _
                                 Dravarel.MGDS.Snap.Nothing, LastVertex, Dravarel.MGDS.RBandArc.PBP, SubArc, oBulge)
-                    Loop Until rc = 1 Or rc = 3
-                    If rc = 3 Then
+                    Loop Until rc = Dravarel.MGDS.Snapped.Mouse Or rc = Dravarel.MGDS.Snapped.Escape
+                    If rc = Dravarel.MGDS.Snapped.Escape Then
                         Exit Do
                     End If
 
@@ -66,13 +66,13 @@ Module Clouds
 
 
                 Select Case rc
-                    Case 1
+                    Case Dravarel.MGDS.Snapped.Mouse
 
                         ' After an undo the pen goes back to the restored end vertex before the
                         ' next arc is added.
-                        If nn = True Then
+                        If afterUndo = True Then
                             Dravarel.MGDS.Cad.MoveTo(LastVertex)
-                            nn = False
+                            afterUndo = False
                         End If
 
                         Dravarel.MGDS.Cad.BulgeTo(oBulge, p)
@@ -106,8 +106,8 @@ Module Clouds
                             Exit Do
                         End If
 
-                    Case 2
-                        ' Code 2 closes the cloud with a last arc back to the first point, but
+                    Case Dravarel.MGDS.Snapped.Enter
+                        ' Enter closes the cloud with a last arc back to the first point, but
                         ' only when the primitive already has more than two points.
                         If np > 2 Then
                             Dravarel.MGDS.Cad.BulgeTo(oBulge, fp)
@@ -115,15 +115,15 @@ Module Clouds
 
                         Exit Do
 
-                    Case 3
+                    Case Dravarel.MGDS.Snapped.Escape
                         Exit Do
 
-                    ' Code 4 removes the last arc.
-                    Case 4         ' Manipulate start of arcs
+                    ' Backspace removes the last arc.
+                    Case Dravarel.MGDS.Snapped.Backspace         ' Manipulate start of arcs
 
                         ' The selection is read only on the first undo in a row, so repeated undos
                         ' keep working on the same primitive.
-                        If nn = False Then
+                        If afterUndo = False Then
                             Dravarel.MGDS.Cad.GetPriSelections(1, iPts)
                         End If
 
@@ -151,12 +151,12 @@ Module Clouds
                             Direction = True
                         End If
 
-                        nn = True
+                        afterUndo = True
                         ' This keeps the loop running after an undo.
-                        rc = 1
+                        rc = Dravarel.MGDS.Snapped.Mouse
                 End Select
 
-            Loop Until rc <> 1
+            Loop Until rc <> Dravarel.MGDS.Snapped.Mouse
 
             Dravarel.MGDS.Cad.SetCursorFromFile("")
         Catch exDev As Dravarel.MGDS.ApiException

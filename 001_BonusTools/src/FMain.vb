@@ -10,12 +10,12 @@ Friend Class FMain
     ''' </summary>
     Private Sub Create_toolbars()
 
-        Dim mycladd As New Dravarel.MGDS.Conversation
+        Dim conv As New Dravarel.MGDS.Conversation
 
         Try
             ' The Cad calls below run inside this conversation. Finally stops it only if it
             ' started, and does so even after an error.
-            mycladd.Start()
+            conv.Start()
 
             ' With no command line arguments the session id is empty, so the ids are fetched from
             ' the running program.
@@ -37,7 +37,7 @@ Friend Class FMain
 
             'Create toolbar : 
 
-            Dravarel.MGDS.Cad.TBarCustomCreate(mytoolbar, 0, "", 0, 0)
+            Dravarel.MGDS.Cad.TBarCustomCreate(mytoolbar, Dravarel.MGDS.Docking.Top, "", 0, 0)
 
             'create buttons : 
 
@@ -50,43 +50,43 @@ Friend Class FMain
             If MyEvent <> 0 Then
                 ' The word after %%MGDSID%% must match a Case in Dispatch_action, or the button
                 ' starts the program and does nothing.
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Clouds", 1, "Draw Clouds", MyEvent, My.Application.Info.DirectoryPath & "\Cloud_free.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Clouds", Dravarel.MGDS.TBarButton.Push, "Draw Clouds", MyEvent, My.Application.Info.DirectoryPath & "\Cloud_free.bmp")
             End If
 
             mybutton = "Check_vert"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Check", 1, "Check Vertices", MyEvent, My.Application.Info.DirectoryPath & "\Check_vert.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Check", Dravarel.MGDS.TBarButton.Push, "Check Vertices", MyEvent, My.Application.Info.DirectoryPath & "\Check_vert.bmp")
             End If
 
             mybutton = "Parabola_PP"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% PPP", 1, "Draw Parabola PP", MyEvent, My.Application.Info.DirectoryPath & "\Parabola_PP.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% PPP", Dravarel.MGDS.TBarButton.Push, "Draw Parabola PP", MyEvent, My.Application.Info.DirectoryPath & "\Parabola_PP.bmp")
             End If
 
             mybutton = "Parabola_LL"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% LLL", 1, "Draw Parabola LL", MyEvent, My.Application.Info.DirectoryPath & "\Parabola_LL.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% LLL", Dravarel.MGDS.TBarButton.Push, "Draw Parabola LL", MyEvent, My.Application.Info.DirectoryPath & "\Parabola_LL.bmp")
             End If
 
             mybutton = "Geometric"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Geometric", 1, "Geometric Properties", MyEvent, My.Application.Info.DirectoryPath & "\Geometric.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Geometric", Dravarel.MGDS.TBarButton.Push, "Geometric Properties", MyEvent, My.Application.Info.DirectoryPath & "\Geometric.bmp")
             End If
 
             mybutton = "Match"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Match", 1, "Match Properties", MyEvent, My.Application.Info.DirectoryPath & "\Match.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Match", Dravarel.MGDS.TBarButton.Push, "Match Properties", MyEvent, My.Application.Info.DirectoryPath & "\Match.bmp")
             End If
 
             mybutton = "Explode"
             MyEvent = Dravarel.MGDS.Cad.GetFreeToolbarEvent(0)
             If MyEvent <> 0 Then
-                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Explode", 1, "Explode", MyEvent, My.Application.Info.DirectoryPath & "\Explode.bmp")
+                Dravarel.MGDS.Cad.TBarInsertButtonFromFile(mytoolbar, 99, mybutton, "{/tmw}""" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %%MGDSID%% Explode", Dravarel.MGDS.TBarButton.Push, "Explode", MyEvent, My.Application.Info.DirectoryPath & "\Explode.bmp")
             End If
 
         Catch ex As Dravarel.MGDS.ApiException
@@ -94,7 +94,7 @@ Friend Class FMain
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Error message")
             Exit Sub
         Finally
-            If mycladd.Started Then mycladd.Stop()
+            If conv.Started Then conv.Stop()
         End Try
     End Sub
 
@@ -131,7 +131,7 @@ Friend Class FMain
             Case Is = "Create"
                 Call Create_toolbars()
             Case Is = "Clouds"
-                Call DrawRevisionCloudFree(0.5)
+                Call DrawRevisionCloudFree(DEFAULT_BULGE)
             Case Is = "Check"
                 Call CheckVertices()
             Case Is = "PPP"

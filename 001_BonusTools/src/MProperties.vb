@@ -25,9 +25,9 @@ Module MProperties
 		Dim cmode As SelectionMode
 		Dim d1 As New matchMain
 		Dim sLayer As Integer = 0
-		Dim istrlayer As String = ""
+		Dim srcLineStyle As String = ""
 		Dim sObject As Integer = 0
-		Dim istrObject As String = ""
+		Dim srcCharStyle As String = ""
 		Dim sPrim As Integer = 0
 		Dim clayobjValue As Integer = 0
 		Dim cRed As Integer = 0
@@ -42,7 +42,7 @@ Module MProperties
 		Dim layer As Integer = 0
 		Dim tobject As Integer = 0
 		Dim tprimitive As Integer = 0
-		Dim ishstr4 As String = ""
+		Dim priType As String = ""
 		Dim curlaytype As String = ""
 
 		ret = True
@@ -114,24 +114,23 @@ Module MProperties
 
 						End If
 
-						' The text style is kept in istrObject and the line style in istrlayer.
-						GetCurPriType(ishstr4)
-						If (ishstr4 = "TEXT") Then
-							GetCurPriStyle(istrObject)
+						GetCurPriType(priType)
+						If (priType = "TEXT") Then
+							GetCurPriStyle(srcCharStyle)
 							d1.CheckBox5.Enabled = True
-							d1.Label5.Text = istrObject
+							d1.Label5.Text = srcCharStyle
 							d1.CheckBox4.CheckState = CheckState.Unchecked
-						ElseIf (ishstr4 = "LINE") Then
-							GetCurPriStyle(istrlayer)
+						ElseIf (priType = "LINE") Then
+							GetCurPriStyle(srcLineStyle)
 							d1.CheckBox4.Enabled = True
-							d1.Label4.Text = istrlayer
+							d1.Label4.Text = srcLineStyle
 							d1.CheckBox5.CheckState = CheckState.Unchecked
 						End If
 					End If
-				ElseIf (s = 2) Then
+				ElseIf (s = Snapped.Enter) Then
 					d1.ShowDialog()
 					ret = False
-				ElseIf (s = 3) Then
+				ElseIf (s = Snapped.Escape) Then
 					SetCursorFromFile("")
 					Exit Sub
 				End If
@@ -162,11 +161,11 @@ Module MProperties
 							SetColourEx(clayobjValue, cRed, cGreen, cBlue, cHue)
 						End If
 
-						GetCurPriType(ishstr4)
-						If ((ishstr4 = "TEXT") And matchChar) Then
-							SetCharStyle(istrObject)
-						ElseIf ((ishstr4 = "LINE") And matchLine) Then
-							SetLineStyle(istrlayer)
+						GetCurPriType(priType)
+						If ((priType = "TEXT") And matchChar) Then
+							SetCharStyle(srcCharStyle)
+						ElseIf ((priType = "LINE") And matchLine) Then
+							SetLineStyle(srcLineStyle)
 						End If
 						CurPrimitive(sLayer, sObject, sPrim)
 						' matchLay wins over matchObj. Nothing is moved when the destination
@@ -185,10 +184,10 @@ Module MProperties
 						DeselectAll()
 						ret = False
 					End If
-				ElseIf (s = 2) Then
+				ElseIf (s = Snapped.Enter) Then
 					d1.ShowDialog()
 					ret = False
-				ElseIf (s = 3) Then
+				ElseIf (s = Snapped.Escape) Then
 					Exit Do
 				End If
 

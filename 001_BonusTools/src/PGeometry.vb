@@ -46,13 +46,13 @@ Module PGeometry
     ''' cvTo may be the same variable as cvFrom, because each component is read before it is
     ''' written.
     ''' </summary>
-    Public Sub fCVMultiplication(ByRef cvTo As Dravarel.MGDS.Cad.Vector, ByRef cvFrom As Dravarel.MGDS.Cad.Vector, ByRef diameter As Double)
-        'This function multiplies every coordinate of Vector1 by Diameter
+    Public Sub fCVMultiplication(ByRef cvTo As Dravarel.MGDS.Cad.Vector, ByRef cvFrom As Dravarel.MGDS.Cad.Vector, ByRef factor As Double)
+        'This function multiplies every coordinate of Vector1 by factor
         'It passes back to Vector2 the result
 
-        cvTo.x = diameter * cvFrom.x ' input x coordinates of Vector1
-        cvTo.y = diameter * cvFrom.y ' input y coordinates of Vector1
-        cvTo.z = diameter * cvFrom.z ' input z coordinates of Vector1
+        cvTo.x = factor * cvFrom.x ' input x coordinates of Vector1
+        cvTo.y = factor * cvFrom.y ' input y coordinates of Vector1
+        cvTo.z = factor * cvFrom.z ' input z coordinates of Vector1
     End Sub
 
     ''' <summary>
@@ -159,7 +159,7 @@ Module PGeometry
 
     ''' <summary>
     ''' The numerator is the z part of cvA x cvB, and the result lies between -pi/2 and pi/2. For
-    ''' example, (1,0) and (0,1) give a ratio of 1, a sine of 0, and Atan(+Infinity) = pi/2, while
+    ''' example, (1,0) and (0,1) give a sine of 1, a cosine of 0, and Atan(+Infinity) = pi/2, while
     ''' (1,0) with itself gives 0.
     ''' </summary>
     Public Sub fCVAngleTwoVector(ByRef angle As Double, ByRef cvA As Dravarel.MGDS.Cad.Vector, ByRef cvB As Dravarel.MGDS.Cad.Vector)
@@ -167,15 +167,15 @@ Module PGeometry
         'It passes out angle
         'It takes in two vectors
 
-        Dim localDcos, localDsin, localDb, localDc As Double
-        Dim dcostan As Double
+        Dim localDsin, localDcos, localDb, localDc As Double
+        Dim dtan As Double
 
         fCVLength(localDb, cvA) ' length of vector A
         fCVLength(localDc, cvB) ' length of vector B
-        localDcos = ((cvA.x * cvB.y) - (cvA.y * cvB.x)) / (localDb * localDc) ' Cosine of the angle between Oxya and Oxyb
-        localDsin = System.Math.Sqrt(1 - (localDcos ^ 2)) ' Sine of the angle between Oxya and Oxyb
-        dcostan = localDcos / localDsin ' Cotangent of the angle between Oxya and Oxyb 
-        angle = System.Math.Atan(dcostan) ' Arctangent of the ratio
+        localDsin = ((cvA.x * cvB.y) - (cvA.y * cvB.x)) / (localDb * localDc) ' Sine of the angle between Oxya and Oxyb
+        localDcos = System.Math.Sqrt(1 - (localDsin ^ 2)) ' Cosine of the angle between Oxya and Oxyb, taken as non-negative
+        dtan = localDsin / localDcos ' Tangent of the angle between Oxya and Oxyb 
+        angle = System.Math.Atan(dtan) ' Arctangent of the ratio
     End Sub
 
     ''' <summary>

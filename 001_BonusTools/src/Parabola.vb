@@ -139,19 +139,19 @@ Module Parabola
 	''' gives 1. Always returns 0.
 	''' </summary>
 	Public Function fCalcBulgeFromTwoPoint(ByRef bulge As Double, ByRef cvP As Dravarel.MGDS.Cad.Vector, ByRef cvLineP As Dravarel.MGDS.Cad.Vector, ByRef cvQ As Dravarel.MGDS.Cad.Vector) As Integer  'attention:no arc
-		Dim cvDiff, cvSum, cvMid, cvT, cvB, cvC, Z As Dravarel.MGDS.Cad.Vector
+		Dim cvDiff, cvChordMid, cvBisector, cvT, cvB, cvC, Z As Dravarel.MGDS.Cad.Vector
 		Dim angleBetweenB_C As Double
 		
 		Z.z = 1
 		
 		fCVNormalVector(cvB, Z, cvLineP)
-		fCVMidPoint(cvSum, cvP, cvQ)
+		fCVMidPoint(cvChordMid, cvP, cvQ)
 		fCVSubtract(cvDiff, cvP, cvQ)
-		fCVNormalVector(cvMid, Z, cvDiff)
+		fCVNormalVector(cvBisector, Z, cvDiff)
 		
 		' If Q lies on the tangent line through P, the two perpendiculars are parallel and the
 		' center is not finite.
-		rv = fCalcIntersectionFromTwoLine(cvP, cvB, cvSum, cvMid, cvT)
+		rv = fCalcIntersectionFromTwoLine(cvP, cvB, cvChordMid, cvBisector, cvT)
 		
 		fCVSubtract(cvB, cvT, cvP)
 		fCVSubtract(cvC, cvT, cvQ)
@@ -283,7 +283,7 @@ Module Parabola
 		
 		fCalcGradientOfDirectrix = -1
 		
-		pi = 3.141592653589793
+		pi = Math.PI
 		
 		rv = fCalcIntersectionFromTwoLine(cvP, cvLineP, cvQ, cvLineQ, cvI_DP1)
 		fCVSubtract(cvDiff1, cvI_DP1, cvP)
@@ -373,7 +373,6 @@ Module Parabola
 		Call Dravarel.MGDS.Cad.CurPriLink(priChain(0).plink)
 		'
 		'   Locate the Primitive vertices.
-		'   Set default viewing transformation.
 		'
 		nVerts = Dravarel.MGDS.Cad.GetCurPriNP()
 		ReDim Preserve cvP(nVerts)
@@ -452,7 +451,6 @@ Module Parabola
 		Loop
 		'
 		'   Locate the Primitive vertices.
-		'   Set default viewing transformation.
 		'
 		Call Dravarel.MGDS.Cad.SelectAdd()
 		Call Dravarel.MGDS.Cad.GetNumSelPrim()

@@ -95,7 +95,7 @@ Module check
                             Cad.CreateFastDrawPhase(Cad.CreateTempLayer("Temp"), 100, PhStat.Editable)
                             '   set as draw phase
                             Cad.CurPhaseNum(-2)
-                            '   here create a "U" shape around vertex
+                            '   here draw a circle (two semicircles) around vertex
                             VertexPt.x = VertexPt.x - Marker
                             Cad.CreateObject("circle:", VertexPt)
 

@@ -1,5 +1,4 @@
 Imports Dravarel.MGDS
-Imports Dravarel.M11
 Friend Class geoMain
     Inherits System.Windows.Forms.Form
 

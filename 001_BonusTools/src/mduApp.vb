@@ -8,7 +8,7 @@ Module mduApp
     ''' </summary>
     Sub Output(ByRef gInfo As mduGlobal.GeoInfo, ByRef strArea As String, ByRef units As String, ByRef strGravity As String, ByRef strMoment As String, ByRef strRadius As String)
         Dim rv As Integer = Cad.GetSetUnits(units)
-        Dim dummyx As String, dummyy As String, dummyz As String
+        Dim gravX As String, gravY As String, gravZ As String
         Dim momX As String, momY As String, momZ As String
         Dim rX As String, rY As String, rZ As String
 
@@ -38,12 +38,12 @@ Module mduApp
         ' Area gets no unit suffix.
         strArea = gInfo.Area.ToString
 
-        dummyx = gInfo.Gravity.x.ToString
-        dummyy = gInfo.Gravity.y.ToString
-        dummyz = gInfo.Gravity.z.ToString
-        strGravity = dummyx & units & "/" & vbCrLf
-        strGravity = strGravity & dummyy & units & "/" & vbCrLf
-        strGravity = strGravity & dummyz & units
+        gravX = gInfo.Gravity.x.ToString
+        gravY = gInfo.Gravity.y.ToString
+        gravZ = gInfo.Gravity.z.ToString
+        strGravity = gravX & units & "/" & vbCrLf
+        strGravity = strGravity & gravY & units & "/" & vbCrLf
+        strGravity = strGravity & gravZ & units
 
         momX = gInfo.Moment.x.ToString
         momY = gInfo.Moment.y.ToString

@@ -60,7 +60,7 @@ Module mduArc
         Dim dLen As Double
         Dim pi As Double
 
-        pi = 3.141592653589793
+        pi = Math.PI
         Call fArcCentre(cvC, cvStart, cvEnd, bulge, cvAxis)
 
         fCVSubtract(cvPE, cvC, cvStart)

@@ -79,15 +79,13 @@ Module mduCalculate
     ''' </summary>
     Public Function fIsSelectionClosedLine() As Boolean
         Dim i As Integer
-        Dim Err As String
         Dim NumSel As Integer
         Dim Tri() As PriTriple
 
         fIsSelectionClosedLine = False
         NumSel = GetNumSelPrim()
         If NumSel <= 0 Then
-            Err = "Nothing selected"
-            fShowMsgbox(Err, 4144)
+            fShowMsgbox(errMessage_NoSelection, 4144)
             Exit Function
         End If
 
@@ -118,14 +116,12 @@ Module mduCalculate
         Dim strPriType As String
         Dim FP, LP As Vector
         Dim NumPoint As Integer
-        Dim Err As String
 
         fIsCurPrimClosedLine = False
         strPriType = ""
         GetCurPriType(strPriType)
         If StrComp(strPriType, "LINE") <> 0 Then
-            Err = "Not a line item"
-            fShowMsgbox(Err, 4144)
+            fShowMsgbox(errMessage_NotLine, 4144)
             Exit Function
         End If
 
@@ -133,8 +129,7 @@ Module mduCalculate
         GetCurPriPt(1, FP)
         GetCurPriPt(NumPoint, LP)
         If Not fCVSame(FP, LP) Then
-            Err = "Not a closed line"
-            fShowMsgbox(Err, 4144)
+            fShowMsgbox(errMessage_NotClosed, 4144)
             Exit Function
         End If
 
@@ -147,7 +142,6 @@ Module mduCalculate
     ''' </summary>
     Public Function fIsSelectionSelfIntersect() As Boolean
         Dim i As Integer
-        Dim Err As String
         Dim NumSel As Integer
         Dim Tri(0) As PriTriple
 
@@ -155,8 +149,7 @@ Module mduCalculate
         fIsSelectionSelfIntersect = True
         NumSel = GetNumSelPrim()
         If NumSel <= 0 Then
-            Err = "Nothing selected"
-            fShowMsgbox(Err, 4144)
+            fShowMsgbox(errMessage_NoSelection, 4144)
             Exit Function
         End If
 

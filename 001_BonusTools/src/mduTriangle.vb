@@ -2,7 +2,6 @@ Module mduTriangle
 
 	Public Sub fTriangleCalcArea(ByRef Area As Double, ByRef cvP1 As Dravarel.MGDS.Cad.Vector, ByRef cvP2 As Dravarel.MGDS.Cad.Vector, ByRef cvP3 As Dravarel.MGDS.Cad.Vector)
 
-		Dim _Area As Double
 		Dim cvA1 As Dravarel.MGDS.Cad.Vector
 		Dim cvA2 As Dravarel.MGDS.Cad.Vector
 		Dim cvT1 As Dravarel.MGDS.Cad.Vector
@@ -18,8 +17,7 @@ Module mduTriangle
 		PGeometry.fCVNormalVector(cvANormal, cvA1, cvA2)
 
 		' Half the normal's z component is the area. The sign is kept, not made positive.
-		_Area = CType(cvANormal.z / 2, Double)
-		Area = _Area
+		Area = cvANormal.z / 2
 
 
 	End Sub
@@ -48,8 +46,8 @@ Module mduTriangle
 		PGeometry.fCVSubtract(cvTriGravP2, gSmallInfo.Gravity, cvP2)
 
 		'/***** Calculate the Moment of Inertia *****/
-		gSmallInfo.Moment.x = CType((System.Math.Pow(cvTriGravP1.y, 2) + cvTriGravP1.y * cvTriGravP2.y + System.Math.Pow(cvTriGravP2.y, 2)) * gSmallInfo.Area / 6, Double)
-		gSmallInfo.Moment.y = CType((System.Math.Pow(cvTriGravP1.x, 2) + cvTriGravP1.x * cvTriGravP2.x + System.Math.Pow(cvTriGravP2.x, 2)) * gSmallInfo.Area / 6, Double)
+		gSmallInfo.Moment.x = (System.Math.Pow(cvTriGravP1.y, 2) + cvTriGravP1.y * cvTriGravP2.y + System.Math.Pow(cvTriGravP2.y, 2)) * gSmallInfo.Area / 6
+		gSmallInfo.Moment.y = (System.Math.Pow(cvTriGravP1.x, 2) + cvTriGravP1.x * cvTriGravP2.x + System.Math.Pow(cvTriGravP2.x, 2)) * gSmallInfo.Area / 6
 		' z is the polar moment, the sum of the x and y moments.
 		gSmallInfo.Moment.z = gSmallInfo.Moment.x + gSmallInfo.Moment.y
 
