@@ -99,7 +99,7 @@ namespace Dravarel.MGDS
 		public static bool IsCurPriMirrored()
 		{
 			MCad.CadClearErrors();
-			// Unlike the other Is* wrappers, 0 is the failure code here. Only exactly 1 means
+			// Unlike most Is* wrappers, 0 is the failure code here. Only exactly 1 means
 			// mirrored, and any other non-zero status returns false.
 			int status = MCad.CadIsCurPriMirrored();
 			if ( status == 0 )
@@ -264,7 +264,7 @@ namespace Dravarel.MGDS
 			// The layer name buffer holds a fixed 1281 characters, the same size as in
 			// LayerScanStart. Keep the two sizes equal so names read by either call are limited
 			// the same way.
-			System.Text.StringBuilder result_sb = new System.Text.StringBuilder(1281);
+			System.Text.StringBuilder result_sb = new System.Text.StringBuilder(LAYER_NAME_BUFSIZE);
 
 			MCad.CadClearErrors();
 			// Here a status of 0 has two meanings: the scan is finished, or the call failed.
@@ -293,7 +293,7 @@ namespace Dravarel.MGDS
 		public static bool LayerScanStart(string scanWild, out string layername, out int llink)
 		{
 			// Use the same 1281-character name buffer as LayerNext.
-			System.Text.StringBuilder result_sb = new System.Text.StringBuilder(1281);
+			System.Text.StringBuilder result_sb = new System.Text.StringBuilder(LAYER_NAME_BUFSIZE);
 
 			MCad.CadClearErrors();
 			// This call starts the scan that later LayerNext calls continue, so it must run first.

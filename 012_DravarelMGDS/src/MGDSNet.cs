@@ -296,8 +296,8 @@ namespace Dravarel.MGDS {
 		TopBackRight 			= 121,
 		TopBackLeft 			= 122,
 		/// <summary>
-		/// Values from 230 up are named directions outside the digit scheme. They can collide with
-		/// a digit sum such as Bottom+Back+Right = 222, so never decode a value digit by digit.
+		/// Values from 230 up are named directions outside the digit scheme. No digit sum reaches
+		/// them (the largest, Bottom+Back+Right, is 222), so never decode them digit by digit.
 		/// </summary>
 		X41     				= 230,
 		Y41     				= 231,

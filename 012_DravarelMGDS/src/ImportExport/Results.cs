@@ -81,9 +81,9 @@ namespace Dravarel.MGDS.ImportExport
 	public class Results : Options
 	{
 		/// <summary>
-		/// Hides Options.Create so that parsing yields a Results instance.
+		/// Parses XML into a Results instance.
 		/// </summary>
-		public static new Results Create(String xml)
+		public static Results Create(String xml)
 		{
 			return CreateImp<Results>(xml, ExtraTypesStatic);
 		}
@@ -109,7 +109,7 @@ namespace Dravarel.MGDS.ImportExport
 		/// No extra types beyond File and Warning, which XmlSerializer finds through the list
 		/// properties.
 		/// </summary>
-		protected static new Type[] ExtraTypesStatic
+		protected static Type[] ExtraTypesStatic
 		{
 			get
 			{

@@ -3,7 +3,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.DWG
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to DWG.
+    /// Class that holds parameters that control the import from DWG.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="DWG.Options")]
    public class Options : Dravarel.MGDS.Import.DXFDWG.Options

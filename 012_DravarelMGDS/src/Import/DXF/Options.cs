@@ -3,7 +3,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.DXF
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to DXF.
+    /// Class that holds parameters that control the import from DXF.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="DXF.Options")]
    public class Options : Dravarel.MGDS.Import.DXFDWG.Options

@@ -4,7 +4,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.DXFDWG
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to DXF or DWG.
+    /// Class that holds parameters that control the import from DXF or DWG.
     /// <para>
     /// DXF and DWG files may contain information that cannot be represented in
     /// MicroStation.  For this reason, paper 360 conversion, cell libraries, pen translation

@@ -3,7 +3,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.MAN
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to MAN.
+    /// Class that holds parameters that control the import from MAN.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="MAN.Options")]
    public class Options : Dravarel.MGDS.Import.SingleUserFile.Options

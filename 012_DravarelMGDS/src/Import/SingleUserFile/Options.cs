@@ -4,7 +4,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.SingleUserFile
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to MAN or XML.
+    /// Class that holds parameters that control the import from MAN or XML.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="SingleUserFile.Options")]
    public abstract class Options : Dravarel.MGDS.ImportExport.Options

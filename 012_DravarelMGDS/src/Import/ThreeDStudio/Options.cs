@@ -4,7 +4,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.ThreeDStudio
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to 3DS format.
+    /// Class that holds parameters that control the import from 3DS format.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="ThreeDStudio.Options")]
     public class Options : Dravarel.MGDS.ImportExport.Options

@@ -3,7 +3,7 @@ using Dravarel.MGDS.ImportExport;
 namespace Dravarel.MGDS.Import.XML
 {
     /// <summary>
-    /// Class that holds parameters that control the export of a view to XML format.
+    /// Class that holds parameters that control the import from XML format.
     /// </summary>
 	[System.Xml.Serialization.XmlTypeAttribute(TypeName="XML.Options")]
    public class Options : Dravarel.MGDS.Import.SingleUserFile.Options
