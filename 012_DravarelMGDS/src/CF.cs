@@ -84,7 +84,7 @@ namespace Dravarel.MGDS
 		{
 			// Message 214 is fetched from the native message table and converted from a UTF-16
 			// pointer; the wrapper name passed as fn tells the caller which call failed.
-			throw new CFException (Marshal.PtrToStringUni(IsiMessage.isiMsg (214)), fn);
+			throw new CFException (Marshal.PtrToStringUni(IsiMessage.isiMsg (IsiMessage.IDS_ISI_CADFILER_APP_ERROR)), fn);
 		}
 
 		//
@@ -110,7 +110,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
 			// Placeable header units per inch: 1440 makes each bounding-box unit one twip, so a
 			// box 2880 units wide is read as 2 inches.
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			// The metafile is built from the native handle only after the failure check, so a
 			// failed render throws before any Metafile wraps an unset handle.
@@ -130,7 +130,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxBottom = (Int16) mfRect.Bottom;
 			WmfHeader.BboxRight = (Int16) mfRect.Right;
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			hMeta = new System.Drawing.Imaging.Metafile (pMeta, WmfHeader);
 		}
@@ -148,7 +148,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxBottom = (Int16) mfRect.Bottom;
 			WmfHeader.BboxRight = (Int16) mfRect.Right;
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			hMeta = new System.Drawing.Imaging.Metafile (pMeta, WmfHeader);
 		}
@@ -166,7 +166,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxBottom = (Int16) mfRect.Bottom;
 			WmfHeader.BboxRight = (Int16) mfRect.Right;
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			hMeta = new System.Drawing.Imaging.Metafile (pMeta, WmfHeader);
 		}
@@ -184,7 +184,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxBottom = (Int16) mfRect.Bottom;
 			WmfHeader.BboxRight = (Int16) mfRect.Right;
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			hMeta = new System.Drawing.Imaging.Metafile (pMeta, WmfHeader);
 		}
@@ -202,7 +202,7 @@ namespace Dravarel.MGDS
 			WmfHeader.BboxBottom = (Int16) mfRect.Bottom;
 			WmfHeader.BboxRight = (Int16) mfRect.Right;
 			WmfHeader.BboxTop = (Int16) mfRect.Top;
-			WmfHeader.Inch = (Int16) 1440; 
+			WmfHeader.Inch = 1440; 
 
 			hMeta = new System.Drawing.Imaging.Metafile (pMeta, WmfHeader);
 		}
@@ -257,14 +257,14 @@ namespace Dravarel.MGDS
 		{
 			// The builder is seeded with the caller's current layer name, so its contents go in as
 			// input as well as coming back out; the capacity caps what the native side may write.
-			StringBuilder phl = new StringBuilder (layName, CF.LAYER_NAME_BUFSIZE);
+			StringBuilder layNameBuf = new StringBuilder (layName, CF.LAYER_NAME_BUFSIZE);
 			// The object name is seeded in the same way as the layer name.
-			StringBuilder ph2 = new StringBuilder (objName, OBJECT_NAME_BUFSIZE);
+			StringBuilder objNameBuf = new StringBuilder (objName, OBJECT_NAME_BUFSIZE);
 			Int32 ok = M_CF.CFFindFirstObjectF (fileID, flags,
-												phl, ref layLink,
-												ph2, ref objLink);
-			layName = phl.ToString();
-			objName = ph2.ToString();
+												layNameBuf, ref layLink,
+												objNameBuf, ref objLink);
+			layName = layNameBuf.ToString();
+			objName = objNameBuf.ToString();
 			// A zero result here means no object was found, not an error, so no exception is
 			// raised and the caller's loop simply ends.
 			return ok != 0;
@@ -296,16 +296,14 @@ namespace Dravarel.MGDS
 		{
 			// The link is returned as is, with no failure check, so the caller has to interpret
 			// whatever value signals no layer.
-			Int32 llink = M_CF.CFFindFirstPrjLayer (dbName, layName, mnem, mnemval);
-			return llink;
+			return M_CF.CFFindFirstPrjLayer (dbName, layName, mnem, mnemval);
 		}
 
 		public static Int32 FindNextPrjLayer ()
 		{
 			// This continues the search begun by FindFirstPrjLayer; no query handle is passed, so
 			// the search position lives in the native library.
-			Int32 llink = M_CF.CFFindNextPrjLayer ();
-			return llink;
+			return M_CF.CFFindNextPrjLayer ();
 		}
 			
 		//
@@ -861,14 +859,14 @@ namespace Dravarel.MGDS
 
 		public static void QLinkGetCreationDate (Int32 linkQuery, Int32 layLink, out DateTime modified)
 		{
-			double modDate;
-			Int32 ok = M_CF.CFQLinkGetCreationDate (linkQuery, layLink, out modDate);
+			double createdDate;
+			Int32 ok = M_CF.CFQLinkGetCreationDate (linkQuery, layLink, out createdDate);
 			if (ok == 0)
 				ApiErrorException ("CF.QLinkGetCreationDate");
 			
 			// The out parameter is named modified, but this method fills it with the creation
 			// date.
-			modified = DateTime.FromOADate (modDate);
+			modified = DateTime.FromOADate (createdDate);
 		}
 
 		public static void QLayerGetModifiedDate (Int32 layQuery, out DateTime modified)
@@ -882,13 +880,13 @@ namespace Dravarel.MGDS
 		}
 		public static void QLayerGetCreationDate (Int32 layQuery, out DateTime modified)
 		{
-			double modDate;
-			Int32 ok = M_CF.CFQLayerGetCreationDate (layQuery, out modDate);
+			double createdDate;
+			Int32 ok = M_CF.CFQLayerGetCreationDate (layQuery, out createdDate);
 			if (ok == 0)
 				ApiErrorException ("CF.QLayerGetCreationDate");
 			
 			// This is also the creation date, returned through a parameter named modified.
-			modified = DateTime.FromOADate (modDate);
+			modified = DateTime.FromOADate (createdDate);
 		}
 
 	}

@@ -496,7 +496,7 @@ namespace Dravarel.MGDS
                         // ApiErrorExceptionIfAny is used here rather than ApiErrorException, so a
                         // zero return with no recorded error also just means there is no first
                         // document.
-                        if (ret == 0 && (MCad.CadErrorOccurred(AppErrorType.MGDS, AppError.RequiresDocument) == 0))
+                        if (ret == 0 && (MCad.CadErrorOccurred(AppErrorType.MGDS, AppError.RequiresDocument) == (int)BOOL.FALSE))
                                 ApiErrorExceptionIfAny ("Cad.DocFirst");
                         docID = str_sb.ToString ();
                         // True only when the native call succeeded. On false, docID holds whatever
@@ -1010,9 +1010,9 @@ namespace Dravarel.MGDS
                         // Each of the three strings gets its own 1281-character buffer, and each
                         // buffer's own Capacity is passed beside it. llink and olink come straight
                         // from the out parameters.
-                        StringBuilder filename_sb = new StringBuilder (1281);
-                        StringBuilder lname_sb = new StringBuilder (1281);
-                        StringBuilder oname_sb = new StringBuilder (1281);
+                        StringBuilder filename_sb = new StringBuilder (WIN_MAX_PATH);
+                        StringBuilder lname_sb = new StringBuilder (LAYER_NAME_BUFSIZE);
+                        StringBuilder oname_sb = new StringBuilder (OBJECT_NAME_BUFSIZE);
                         MCad.CadClearErrors ();
                         int ret = MCad.CadGetCurInstanceF (filename_sb, filename_sb.Capacity, lname_sb, lname_sb.Capacity, out llink,
                                                 oname_sb, oname_sb.Capacity, out olink);

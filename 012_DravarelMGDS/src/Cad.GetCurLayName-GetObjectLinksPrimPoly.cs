@@ -10,7 +10,7 @@ namespace Dravarel.MGDS
     {
       // Fixed buffer of 1281 characters; Capacity is passed as the limit so native code truncates
       // or fails rather than writing past the end.
-      StringBuilder layName_sb = new StringBuilder(1281);
+      StringBuilder layName_sb = new StringBuilder(LAYER_NAME_BUFSIZE);
       // Errors are cleared before every native call so the check after it sees only errors from
       // this call and not stale ones from an earlier call.
       MCad.CadClearErrors();
@@ -138,7 +138,7 @@ namespace Dravarel.MGDS
     public static void GetCurObjName(
         out string objName)
     {
-      StringBuilder objName_sb = new StringBuilder(1281);
+      StringBuilder objName_sb = new StringBuilder(OBJECT_NAME_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetCurObjNameF(
           objName_sb,
@@ -232,7 +232,7 @@ namespace Dravarel.MGDS
     public static void GetCurPhaseCStyle(
        out string cstyleName)
     {
-      StringBuilder name_sb = new StringBuilder(1281);
+      StringBuilder name_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetCurPhaseCStyleF(
           name_sb,
@@ -288,7 +288,7 @@ namespace Dravarel.MGDS
     public static void GetCurPhaseLStyle(
       out string lstyleName)
     {
-      StringBuilder name_sb = new StringBuilder(1281);
+      StringBuilder name_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetCurPhaseLStyleF(
           name_sb,
@@ -445,7 +445,7 @@ namespace Dravarel.MGDS
     public static void GetCurPriLinestyle(
       out string style)
     {
-      StringBuilder style_sb = new StringBuilder(1281);
+      StringBuilder style_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetCurPriLinestyleF(
           style_sb,
@@ -573,7 +573,7 @@ namespace Dravarel.MGDS
     public static void GetCurPriStyle(
       out string style)
     {
-      StringBuilder style_sb = new StringBuilder(1281);
+      StringBuilder style_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetCurPriStyleF(
           style_sb,
@@ -848,8 +848,8 @@ namespace Dravarel.MGDS
       out string cutFaceMatstyle,
       out string cutFaceLinestyle)
     {
-      StringBuilder cutFaceMatstyle_sb = new StringBuilder(1281);
-      StringBuilder cutFaceLinestyle_sb = new StringBuilder(1281);
+      StringBuilder cutFaceMatstyle_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
+      StringBuilder cutFaceLinestyle_sb = new StringBuilder(STYLE_NAME_BUFSIZE);
       MCad.CadClearErrors();
       // Each buffer is passed with its own capacity, so the two style names are limited separately
       // to 1281 characters each.
@@ -942,7 +942,7 @@ namespace Dravarel.MGDS
     public static void GetEntityMapName(
       out string filename)
     {
-      StringBuilder filename_sb = new StringBuilder(1281);
+      StringBuilder filename_sb = new StringBuilder(WIN_MAX_PATH);
       MCad.CadClearErrors();
       int status = MCad.CadGetEntityMapNameF(
           filename_sb,
@@ -1119,14 +1119,14 @@ namespace Dravarel.MGDS
       int olink)
     {
       MCad.CadClearErrors();
-      int plink = MCad.CadGetLayerOfChild(
+      int layLink = MCad.CadGetLayerOfChild(
           llink,
           olink);
-      if (plink == -1)
+      if (layLink == -1)
       {
         ApiErrorException("Cad.GetLayerOfChild");
       }
-      return plink;
+      return layLink;
     }
 
     public static int GetLayerOfParent(
@@ -1134,15 +1134,15 @@ namespace Dravarel.MGDS
       out int olink)
     {
       MCad.CadClearErrors();
-      int plink = MCad.CadGetLayerOfParent(
+      int parentLayLink = MCad.CadGetLayerOfParent(
           llink,
           out olink);
       // olink is an out value set by the native call alongside the returned layer link.
-      if (plink == -1)
+      if (parentLayLink == -1)
       {
         ApiErrorException("Cad.GetLayerOfParent");
       }
-      return plink;
+      return parentLayLink;
     }
 
     public static MatSubs GetMaterialSubs()
@@ -1180,8 +1180,8 @@ namespace Dravarel.MGDS
       out string wordlist)
     {
       // Prompt and word-list buffers are 1276 characters, not the 1281 used for names elsewhere.
-      StringBuilder prompt_sb = new StringBuilder(1276);
-      StringBuilder wordlist_sb = new StringBuilder(1276);
+      StringBuilder prompt_sb = new StringBuilder(MNEM_PROMPT_BUFSIZE);
+      StringBuilder wordlist_sb = new StringBuilder(MNEM_WORDLIST_BUFSIZE);
       MCad.CadClearErrors();
       int status = MCad.CadGetMnemDefLVF(
                  mnem,
@@ -1334,17 +1334,17 @@ namespace Dravarel.MGDS
       string wildcard)
     {
       MCad.CadClearErrors();
-      int status = MCad.CadGetObjectCountPoly(
+      int count = MCad.CadGetObjectCountPoly(
                  scan,
                  scanEH,
                  wildcard);
-      // The count comes back in status; -1 means error and any other value is the number of
+      // The call returns the count; -1 means error and any other value is the number of
       // matching objects.
-      if (status == -1)
+      if (count == -1)
       {
         ApiErrorException("Cad.GetObjectCountPoly");
       }
-      return status;
+      return count;
     }
 
     public static int GetObjectCountPrimPoly(

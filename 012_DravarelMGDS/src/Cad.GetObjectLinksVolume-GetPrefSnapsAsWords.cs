@@ -264,7 +264,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefBlankManFile(out string path)
         {
-            StringBuilder sb_path = new StringBuilder(1025+256);
+            StringBuilder sb_path = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             // The native side writes at most Capacity characters. If a longer stored value does
             // not fit, the status check decides whether that counts as a failure.
@@ -276,7 +276,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefBmpDibEditor(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefBmpDibEditorF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefBmpDibEditor");
@@ -322,7 +322,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefCVFFiles(out string directory)
         {
-            StringBuilder sb_directory = new StringBuilder(1025+256);
+            StringBuilder sb_directory = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefCVFFilesF(sb_directory, sb_directory.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefCVFFiles");
@@ -332,7 +332,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDefLayName(out string layName)
         {
-            StringBuilder sb_layName = new StringBuilder(1025+256);
+            StringBuilder sb_layName = new StringBuilder(LAYER_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDefLayNameF(sb_layName, sb_layName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDefLayName");
@@ -356,7 +356,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDefObjName(out string objName)
         {
-            StringBuilder sb_objName = new StringBuilder(1025+256);
+            StringBuilder sb_objName = new StringBuilder(OBJECT_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDefObjNameF(sb_objName, sb_objName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDefObjName");
@@ -370,7 +370,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimAngleCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimAngleCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimAngleCstyle");
@@ -380,7 +380,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimAngleLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimAngleLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimAngleLstyle");
@@ -390,7 +390,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimArcLenCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimArcLenCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimArcLenCstyle");
@@ -400,7 +400,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimArcLenLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimArcLenLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimArcLenLstyle");
@@ -410,7 +410,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimChainCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimChainCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimChainCstyle");
@@ -420,7 +420,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimChainLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimChainLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimChainLstyle");
@@ -430,7 +430,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimDatumCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimDatumCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimDatumCstyle");
@@ -440,7 +440,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimDatumLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimDatumLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimDatumLstyle");
@@ -450,7 +450,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimDistCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimDistCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimDistCstyle");
@@ -460,7 +460,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimDistLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimDistLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimDistLstyle");
@@ -500,7 +500,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimRadiusCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimRadiusCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimRadiusCstyle");
@@ -510,7 +510,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimRadiusLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimRadiusLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimRadiusLstyle");
@@ -520,7 +520,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimRunCstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimRunCstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimRunCstyle");
@@ -530,7 +530,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDimRunLstyle(out string style)
         {
-            StringBuilder sb_style = new StringBuilder(1025+256);
+            StringBuilder sb_style = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDimRunLstyleF(sb_style, sb_style.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDimRunLstyle");
@@ -590,7 +590,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDXFLineTypeFile(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDXFLineTypeFileF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDXFLineTypeFile");
@@ -612,7 +612,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefDXFTextStyleFile(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefDXFTextStyleFileF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefDXFTextStyleFile");
@@ -640,7 +640,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefEpixEditor(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefEpixEditorF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefEpixEditor");
@@ -657,7 +657,7 @@ namespace Dravarel.MGDS
             // The template name uses the medium buffer and the file uses the larger path buffer,
             // because the two can differ in length.
             StringBuilder sb_name = new StringBuilder(MEDIUM_BUFSIZE);
-            StringBuilder sb_file = new StringBuilder(1025+256);
+            StringBuilder sb_file = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefFirstTemplateF(sb_name, sb_name.Capacity,
                                                     sb_file, sb_file.Capacity);
@@ -747,7 +747,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefImagesDir(out string imgDir)
         {
-            StringBuilder sb_imgDir = new StringBuilder(1025+256);
+            StringBuilder sb_imgDir = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefImagesDirF(sb_imgDir, sb_imgDir.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefImagesDir");
@@ -757,7 +757,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefJpegEditor(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefJpegEditorF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefJpegEditor");
@@ -776,7 +776,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefLayAssistCfg(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefLayAssistCfgF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefLayAssistCfg");
@@ -804,7 +804,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefMenuCfg(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefMenuCfgF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefMenuCfg");
@@ -819,7 +819,7 @@ namespace Dravarel.MGDS
         GetPrefNextTemplate(out string name, out string file)
         {
             StringBuilder sb_name = new StringBuilder(MEDIUM_BUFSIZE);
-            StringBuilder sb_file = new StringBuilder(1025+256);
+            StringBuilder sb_file = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefNextTemplateF(sb_name, sb_name.Capacity,
                                                    sb_file, sb_file.Capacity);
@@ -890,7 +890,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefObjAssistCfg(out string fileName)
         {
-            StringBuilder sb_fileName = new StringBuilder(1025+256);
+            StringBuilder sb_fileName = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefObjAssistCfgF(sb_fileName, sb_fileName.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefObjAssistCfg");
@@ -934,7 +934,7 @@ namespace Dravarel.MGDS
         public static void
         GetPrefProjectDefault(out string directory)
         {
-            StringBuilder sb_directory = new StringBuilder(1025+256);
+            StringBuilder sb_directory = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int ret = MCad.CadGetPrefProjectDefaultF(sb_directory, sb_directory.Capacity);
             if(ret == 0) ApiErrorException("Cad.GetPrefProjectDefault");

@@ -46,7 +46,7 @@ namespace Dravarel.MGDS {
         public static void GetPrefTemplates(out string directory) {
             // The capacity is passed to native code as the maximum number of characters it may
             // write, so the result is limited to what fits in this buffer.
-            StringBuilder path = new StringBuilder(1281);
+            StringBuilder path = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             // For string queries, 0 means failure, whereas flag queries use -1.
             int status = MCad.CadGetPrefTemplatesF(path, path.Capacity);
@@ -67,7 +67,7 @@ namespace Dravarel.MGDS {
         ///  Name of the text directory.
         /// </param>
         public static void GetPrefTextDir(out string txtDir) {
-            StringBuilder path = new StringBuilder(1281);
+            StringBuilder path = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int status = MCad.CadGetPrefTextDirF(path, path.Capacity);
             // Unlike GetPrefTemplates, the text is copied out before the status is checked.
@@ -85,7 +85,7 @@ namespace Dravarel.MGDS {
         ///  Returns the filename for the editor used for inspecting TIFF files.
         /// </param>
         public static void GetPrefTiffEditor(out string fileName) {
-            StringBuilder path = new StringBuilder(1281);
+            StringBuilder path = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int status = MCad.CadGetPrefTiffEditorF(path, path.Capacity);
             // The out value is assigned before the failure check, as in GetPrefTextDir.
@@ -366,23 +366,23 @@ namespace Dravarel.MGDS {
             int unpackIndex = 0;            // Next free index in the array.
             // This starts at 1 only so the loop body runs at least once; the first query
             // overwrites it before it is used as a size.
-            int isPacked = 1;               // Count of links in the current operation.
+            int opLinkCount = 1;            // Count of links in the current operation.
             int count = 0;
             // The loop repeats while the last unpack delivered fewer links than its round
             // announced, and stops once a round is fully unpacked. For example, if the first round
             // announces 5 and unpacks 5, the loop ends with an array of length 5. If the first
             // round announces 0, the array is resized to length 0, nothing is unpacked and an
             // empty (non-null) array is returned.
-            while( count < isPacked ) {
+            while( count < opLinkCount ) {
                 // Query the count of new links to add to the array.
-                isPacked = Cad.CadGetPriLinksOperation(unpackIndex);
+                opLinkCount = Cad.CadGetPriLinksOperation(unpackIndex);
                 // The -1 check must come before the resize, because a count of -1 would make the
                 // new length smaller than unpackIndex.
-                if( isPacked == -1 ) {
+                if( opLinkCount == -1 ) {
                     Cad.ApiErrorException("Cad.GetPriLinks");
                 }
                 // Add more room for the new links.
-                Array.Resize<int>(ref priLinkArray, unpackIndex + isPacked);
+                Array.Resize<int>(ref priLinkArray, unpackIndex + opLinkCount);
                 // Add the new links.
                 unsafe {
                     // The array is pinned only for the duration of the native call, so the garbage
@@ -390,7 +390,7 @@ namespace Dravarel.MGDS {
                     // at unpackIndex so earlier rounds are not overwritten. For a zero-length
                     // array, fixed yields a null pointer.
                     fixed( int* iPtr = priLinkArray ) {
-                        count = Cad.CadUnpackPriLinks(isPacked, iPtr + unpackIndex);
+                        count = Cad.CadUnpackPriLinks(opLinkCount, iPtr + unpackIndex);
                     }
                 }
                 // The -1 check comes before unpackIndex is advanced, so a failed round never moves
@@ -735,16 +735,16 @@ namespace Dravarel.MGDS {
             // names and paths.
             StringBuilder result = new StringBuilder(SMALL_BUFSIZE);
             MCad.CadClearErrors();
-            // The return value is the angle itself, with -1 reserved for failure, so an angle
-            // value of -1 cannot be returned successfully.
-            int angle = MCad.CadGetSetAngleF(result, result.Capacity);
-            if( angle == -1 ) {
+            // The return value is the number of decimal places for angles, with -1 reserved for
+            // failure.
+            int places = MCad.CadGetSetAngleF(result, result.Capacity);
+            if( places == -1 ) {
                 Cad.ApiErrorException("Cad.GetSetAngle");
             }
             // The unit text is only meaningful after a successful call, which is why it is read
             // after the check.
             units = result.ToString();
-            return angle;
+            return places;
         }
 
         /// <summary>
@@ -831,7 +831,7 @@ namespace Dravarel.MGDS {
         ///  Result buffer for obtaining style name.
         /// </param>
         public static void GetSetCharStyle(out string cstyle) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int status = MCad.CadGetSetCharStyleF(result, result.Capacity);
             if( status == 0 ) {
@@ -906,7 +906,7 @@ namespace Dravarel.MGDS {
         ///  Result buffer for obtaining linestyle name.
         /// </param>
         public static void GetSetEditLineStyle(out string lstyle) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int status = MCad.CadGetSetEditLineStyleF(result, result.Capacity);
             if( status == 0 ) {
@@ -957,7 +957,7 @@ namespace Dravarel.MGDS {
         ///  Result buffer for obtaining the object name.
         /// </param>
         public static void GetSetEditObj(out string objName) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(OBJECT_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int status = MCad.CadGetSetEditObjF(result, result.Capacity);
             if( status == 0 ) {
@@ -974,7 +974,7 @@ namespace Dravarel.MGDS {
         ///  Result buffer for obtaining style name.
         /// </param>
         public static void GetSetEditText(out string cstyle) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int status = MCad.CadGetSetEditTextF(result, result.Capacity);
             if( status == 0 ) {
@@ -1068,13 +1068,13 @@ namespace Dravarel.MGDS {
         /// </summary>
         public static int GetSetLayLink() {
             MCad.CadClearErrors();
-            int iD = MCad.CadGetSetLayLink();
+            int layLink = MCad.CadGetSetLayLink();
             // -1 may be a legitimate "no layer link" answer, so failure is reported only if this
             // call actually recorded an error.
-            if( iD == -1 ) {
+            if( layLink == -1 ) {
                 Cad.ApiErrorExceptionIfAny("Cad.GetSetLayLink");
             }
-            return iD;
+            return layLink;
         }
 
         /// <summary>
@@ -1102,7 +1102,7 @@ namespace Dravarel.MGDS {
         ///  Result buffer for the linestyle name.
         /// </param>
         public static void GetSetLineStyle(out string lstyle) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(STYLE_NAME_BUFSIZE);
             MCad.CadClearErrors();
             int status = MCad.CadGetSetLineStyleF(result, result.Capacity);
             if( status == 0 ) {
@@ -1133,13 +1133,13 @@ namespace Dravarel.MGDS {
         /// </summary>
         public static int GetSetObjLink() {
             MCad.CadClearErrors();
-            int iD = MCad.CadGetSetObjLink();
+            int objLink = MCad.CadGetSetObjLink();
             // As with the layer link, -1 is treated as a failure only when an error was recorded
             // after the clear above.
-            if( iD == -1 ) {
+            if( objLink == -1 ) {
                 Cad.ApiErrorExceptionIfAny("Cad.GetSetObjLink");
             }
-            return iD;
+            return objLink;
         }
 
         /// <summary>
@@ -1152,14 +1152,14 @@ namespace Dravarel.MGDS {
         public static int GetSetUnits(out string units) {
             StringBuilder result = new StringBuilder(SMALL_BUFSIZE);
             MCad.CadClearErrors();
-            // As with GetSetAngle, the returned number is the setting itself, and -1 is reserved
+            // As with GetSetAngle, the returned number is the decimal places, and -1 is reserved
             // for failure.
-            int distance = MCad.CadGetSetUnitsF(result, result.Capacity);
-            if( distance == -1 ) {
+            int places = MCad.CadGetSetUnitsF(result, result.Capacity);
+            if( places == -1 ) {
                 Cad.ApiErrorException("Cad.GetSetUnits");
             }
             units = result.ToString();
-            return distance;
+            return places;
         }
 
         /// <summary>
@@ -1492,7 +1492,7 @@ namespace Dravarel.MGDS {
         ///  String buffer for file path.
         /// </param>
         public static void GetStyleMapName(out string filename) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int status = MCad.CadGetStyleMapNameF(result, result.Capacity);
             if( status == 0 ) {
@@ -1509,7 +1509,7 @@ namespace Dravarel.MGDS {
         ///  Style file path.
         /// </param>
         public static void GetStylePath(out string path) {
-            StringBuilder result = new StringBuilder(1281);
+            StringBuilder result = new StringBuilder(WIN_MAX_PATH);
             MCad.CadClearErrors();
             int status = MCad.CadGetStylePathF(result, result.Capacity);
             if( status == 0 ) {

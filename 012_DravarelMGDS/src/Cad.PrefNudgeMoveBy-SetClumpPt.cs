@@ -1581,13 +1581,13 @@ namespace Dravarel.MGDS
             // The buffer starts with the caller's snap text and has room for TINY_BUFSIZE
             // characters. If snap is longer, the builder grows to hold it, and the larger capacity
             // is what gets passed on.
-            StringBuilder status = new StringBuilder(snap, TINY_BUFSIZE);
+            StringBuilder snap_sb = new StringBuilder(snap, TINY_BUFSIZE);
             MCad.CadClearErrors();
-            // status.Capacity is passed as the buffer size so that the native side knows how many
-            // characters it may write back into status.
+            // snap_sb.Capacity is passed as the buffer size so that the native side knows how many
+            // characters it may write back into snap_sb.
             int ret = MCad.CadRubberBandArcF(
                 out argPos,
-                status, status.Capacity,
+                snap_sb, snap_sb.Capacity,
                 prompt,
                 snapType,
                 ref startPt,
@@ -1602,7 +1602,7 @@ namespace Dravarel.MGDS
             }
             // snap is overwritten with whatever the application left in the buffer, which may
             // differ from the text passed in.
-            snap = status.ToString();
+            snap = snap_sb.ToString();
             // The raw return code is cast straight to Snapped. A code outside its defined values
             // still converts without error.
             return (Snapped)ret;
@@ -1626,13 +1626,13 @@ namespace Dravarel.MGDS
         {
             // This is seeded from snap with TINY_BUFSIZE capacity, as in RubberBandArc. The
             // capacity is also the size reported to the native call.
-            StringBuilder status = new StringBuilder(snap, TINY_BUFSIZE);
+            StringBuilder snap_sb = new StringBuilder(snap, TINY_BUFSIZE);
             MCad.CadClearErrors();
             // argPos is always assigned because it is an out parameter, even when the call is
             // rejected.
             int ret = MCad.CadRubberBandCircleF(
                 out argPos,
-                status, status.Capacity,
+                snap_sb, snap_sb.Capacity,
                 prompt,
                 snapType,
                 ref centre);
@@ -1641,7 +1641,7 @@ namespace Dravarel.MGDS
                 ApiErrorException("Cad.RubberBandCircle");
             }
             // The caller's snap string is replaced with the text returned in the buffer.
-            snap = status.ToString();
+            snap = snap_sb.ToString();
             // The return code is cast unchecked to Snapped.
             return (Snapped)ret;
         }
@@ -1666,11 +1666,11 @@ namespace Dravarel.MGDS
         {
             // Same buffer scheme as the other rubber-band calls: seeded from snap, with its
             // capacity passed along.
-            StringBuilder status = new StringBuilder(snap, TINY_BUFSIZE);
+            StringBuilder snap_sb = new StringBuilder(snap, TINY_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadRubberBandLineF(
                 out argPos,
-                status, status.Capacity,
+                snap_sb, snap_sb.Capacity,
                 prompt,
                 snapType,
                 ref startPt,
@@ -1680,7 +1680,7 @@ namespace Dravarel.MGDS
                 ApiErrorException("Cad.RubberBandLine");
             }
             // snap receives the buffer contents written back by the application.
-            snap = status.ToString();
+            snap = snap_sb.ToString();
             // The return code is cast unchecked to Snapped.
             return (Snapped)ret;
         }
@@ -1751,11 +1751,11 @@ namespace Dravarel.MGDS
         {
             // Same buffer scheme as the other rubber-band calls: seeded from snap, with its
             // capacity passed along.
-            StringBuilder status = new StringBuilder(snap, TINY_BUFSIZE);
+            StringBuilder snap_sb = new StringBuilder(snap, TINY_BUFSIZE);
             MCad.CadClearErrors();
             int ret = MCad.CadRubberBandRectangleF(
                 out argPos,
-                status, status.Capacity,
+                snap_sb, snap_sb.Capacity,
                 prompt,
                 snapType,
                 ref startPt,
@@ -1765,7 +1765,7 @@ namespace Dravarel.MGDS
                 ApiErrorException("Cad.RubberBandRectangle");
             }
             // snap is replaced with the text the application wrote back.
-            snap = status.ToString();
+            snap = snap_sb.ToString();
             // The return code is cast unchecked to Snapped.
             return (Snapped)ret;
         }

@@ -1117,7 +1117,7 @@ namespace Dravarel.MGDS
 		{
 			// The buffer is sized the same as in the view scan. The capacity bounds what the
 			// native side may write.
-			StringBuilder sNameSB = new StringBuilder(1281);
+			StringBuilder sNameSB = new StringBuilder(STYLE_NAME_BUFSIZE);
 
 			MCad.CadClearErrors();
 
@@ -1140,7 +1140,7 @@ namespace Dravarel.MGDS
 		/// <param name="sName">Style Name found</param>
 		public static bool StyleScanNext(Style styleType, out string sName)
 		{
-			StringBuilder sNameSB = new StringBuilder(1281);
+			StringBuilder sNameSB = new StringBuilder(STYLE_NAME_BUFSIZE);
 
 			MCad.CadClearErrors();
 

@@ -179,12 +179,9 @@ namespace Dravarel.MGDS
       /// </summary>
       public override string ToString()
       {
-        string fmt;
-
         // Index 3 is the list separator used twice, so (3,7,2) prints as "(3,7,2)" with a comma
         // separator.
-        fmt = "({0}{3}{1}{3}{2})";
-        return (string.Format(fmt, llink, vlink, plink,
+        return (string.Format("({0}{3}{1}{3}{2})", llink, vlink, plink,
             System.Globalization.CultureInfo.CurrentCulture.TextInfo.ListSeparator));
       }
 
@@ -354,7 +351,7 @@ namespace Dravarel.MGDS
           case -7: return System.Windows.Forms.DialogResult.No;
           // Any value outside -1 to -7 is reported with error code 215; if that call returns
           // instead of throwing, Ignore is the fallback result.
-          default: ApiErrorException(cadName, 215);
+          default: ApiErrorException(cadName, IsiMessage.IDS_ISI_CADLINK_APP_ERROR);
             return System.Windows.Forms.DialogResult.Ignore;
         }
       }

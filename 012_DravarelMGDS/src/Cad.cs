@@ -145,7 +145,7 @@ public partial class Cad {
             // The exception message is never empty; the generic fallback message fills in when no
             // text was found.
             if (label.Length == 0) {
-                label = Marshal.PtrToStringUni(IsiMessage.isiMsg(215u));
+                label = Marshal.PtrToStringUni(IsiMessage.isiMsg(IsiMessage.IDS_ISI_CADLINK_APP_ERROR));
             }
             throw new CadException(label, fn, errtypes);
         }
@@ -157,7 +157,7 @@ public partial class Cad {
     /// and carries an empty error list.
     /// </summary>
     static void ApiArraySizeError(string fn, string arrayParam) {
-        string errmsg = string.Format(Marshal.PtrToStringUni(IsiMessage.isiMsg(216u)),arrayParam) ;
+        string errmsg = string.Format(Marshal.PtrToStringUni(IsiMessage.isiMsg(IsiMessage.IDS_ISI_CADLINK_ARRAY_ERROR)),arrayParam) ;
         throw new CadException(errmsg, fn, new int[0]);
     }
     

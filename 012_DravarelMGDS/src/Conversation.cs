@@ -58,7 +58,7 @@ namespace Dravarel.MGDS
                 // code 223. _started is set only when no exception is thrown, so a failed start
                 // leaves the object able to retry.
                 if (ret == Conv.Ret.Fail || ret == Conv.Ret.Timeout)
-                    Cad.ApiErrorException("Conversation.Start", ret == Conv.Ret.Fail ? 222 : 223);
+                    Cad.ApiErrorException("Conversation.Start", ret == Conv.Ret.Fail ? IsiMessage.IDS_ISI_CADLINK_CONVSTARTFAIL : IsiMessage.IDS_ISI_CADLINK_CONVSTARTTIMEOUT);
                 _started = true;
             }
         }
