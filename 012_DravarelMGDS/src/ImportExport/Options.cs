@@ -22,17 +22,18 @@ namespace Dravarel.MGDS.ImportExport
 
         private static XmlSerializer GetSerializer(Type type, Type[] extraTypes)
         {
-            StringBuilder key = new StringBuilder(type.AssemblyQualifiedName);
+            StringBuilder keyBuilder = new StringBuilder(type.AssemblyQualifiedName);
             if (extraTypes != null)
                 foreach (Type extra in extraTypes)
-                    key.Append('|').Append(extra == null ? "" : extra.AssemblyQualifiedName);
+                    keyBuilder.Append('|').Append(extra == null ? "" : extra.AssemblyQualifiedName);
+            string key = keyBuilder.ToString();
             lock (serializers)
             {
                 XmlSerializer serializer;
-                if (!serializers.TryGetValue(key.ToString(), out serializer))
+                if (!serializers.TryGetValue(key, out serializer))
                 {
                     serializer = new XmlSerializer(type, extraTypes);
-                    serializers.Add(key.ToString(), serializer);
+                    serializers.Add(key, serializer);
                 }
                 return serializer;
             }
