@@ -158,10 +158,10 @@ Module Clouds
 
             Loop Until rc <> Dravarel.MGDS.Snapped.Mouse
 
-            Dravarel.MGDS.Cad.SetCursorFromFile("")
         Catch exDev As Dravarel.MGDS.ApiException
             MsgBox(exDev.Message, MsgBoxStyle.Exclamation)
         Finally
+            If Conversation.Started Then Dravarel.MGDS.Cad.SetCursorFromFile("")
             If Conversation.Started Then Conversation.Stop()
         End Try
     End Sub

@@ -158,6 +158,13 @@ Public Class BonusToolsTests
     End Sub
 
     <Fact>
+    Public Sub CloudsCancelledAtTheFirstPointPutsTheDefaultCursorBack()
+        Host.Load("window Plan" & vbLf, "Escape" & vbLf)
+        Dim texts As List(Of String) = Nothing
+        Assert.EndsWith("Cursor: the default arrow", Shown("Clouds", texts).TrimEnd())
+    End Sub
+
+    <Fact>
     Public Sub CheckRingsEachVertexAndBackspaceDeletesIt()
         Host.Load(Path & "view 0 0 30 40" & vbLf, "Mouse 14 0 0 1 12 102 V" & vbLf & "Enter" & vbLf & "Backspace" & vbLf & "Enter" & vbLf & "Enter" & vbLf & "Escape" & vbLf)
         Dim texts As List(Of String) = Nothing
