@@ -199,7 +199,9 @@ Module MProperties
 		Catch ex As ApiException
 			MsgBox(ex.Message, vbExclamation, "Match Properties")
 		Finally
+			d1.Dispose()
 			If (cn.Started = True) Then
+				SetCursorFromFile("")
 				cn.Stop()
 			End If
 		End Try
