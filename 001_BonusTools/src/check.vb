@@ -144,11 +144,11 @@ Module check
                 End Select
 
             End While
-            ' An empty file name puts the default cursor back.
-            Cad.SetCursorFromFile("")
         Catch x As ApiException
             MsgBox(x.Message, MsgBoxStyle.Exclamation, "Error message")
         Finally
+            ' An empty file name puts the default cursor back.
+            If chConv.Started Then Cad.SetCursorFromFile("")
             ' Stop is called only if Start succeeded.
             If chConv.Started Then chConv.Stop()
             ' The form is closed on every exit, including after an error.
@@ -202,6 +202,7 @@ Module check
                             Cad.SelectAdd()
                             'add temp primitive to the selction
                             Cad.CurPrimitive(Pri(0).llink, Pri(0).vlink, Pri(0).plink)
+                            Cad.SelectAdd()
                             'and snip all primitive indexed by items 1 and 2
                             Cad.SnipSel(Snip.DelNone)
                             'if we created the temp layer, delete it.
