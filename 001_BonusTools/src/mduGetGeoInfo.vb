@@ -253,6 +253,7 @@ Err:
         On Error GoTo Err
 
         If Not (fGetGeoInfoFromSelection(gSelInfo)) Then
+            fGetGeoInfoMain = False
             Exit Function
         End If
 
