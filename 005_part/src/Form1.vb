@@ -160,7 +160,7 @@ Public Class Form1
 				objRegFile.Close()
 				TempReg = appPath & "Shared.reg"
 				Call ExportAccel("HKEY_CURRENT_USER\Software\Dravarel\MicroGDS\" & sVersion & "\SharedSettings", TempReg)
-				Kill(TempReg)
+				If File.Exists(TempReg) Then Kill(TempReg)
 				StatusBarPanel1.Text = "Status: Finished exporting"
 			Else
 				objLogFile = System.IO.File.AppendText(logFile)
@@ -297,7 +297,7 @@ Public Class Form1
 					objNewFile.WriteLine(nextLine)
 					Do Until Strings.Right(nextLine, 1) <> "\" 'continuation line found
 						nextLine = objFile.ReadLine
-						objNewFile.WriteLine(nextLine & vbCrLf)
+						objNewFile.WriteLine(nextLine)
 					Loop
 				End If
 			Loop
@@ -563,6 +563,7 @@ Public Class Form1
 						Exit Do
 					Else
 						modifyFile = False
+						objFile.Close()
 						objLogFile = System.IO.File.AppendText(logFile)
 						objLogFile.WriteLine("Import cancelled")
 						objLogFile.Flush()
@@ -608,7 +609,7 @@ Public Class Form1
 				Next
 			Catch
 			Finally
-				objReg.Close()
+				If objReg IsNot Nothing Then objReg.Close()
 			End Try
 		End If
 		' Wait = True blocks until regedit exits. reStart is set whatever the outcome of the

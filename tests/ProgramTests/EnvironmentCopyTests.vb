@@ -223,4 +223,17 @@ Public Class EnvironmentCopyTests
             Assert.Equal(16, DirectCast(keys.GetValue("AccelTable"), Byte()).Length)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ShortcutsOfAVersionWithoutSharedSettingsAndToolbarsIntoAVersionWithoutThemGoThrough()
+        SeedRegistry()
+        Using form = Start(Host10, "")
+            Run(form, True, False, True, False)
+            Choose(form, "microgds pro 9.0")
+            Registry.CurrentUser.DeleteSubKeyTree(Products & "MicroGDS Pro 9.0\en\TB")
+            Run(form, True, False, False, True)
+            Run(form, False, False, True, False, DialogResult.No, DialogResult.Yes)
+        End Using
+        Assert.Equal("Standard", Value("MicroGDS Pro 9.0\en\TB\Toolbar1", "Name"))
+    End Sub
 End Class
