@@ -179,6 +179,8 @@ Partial Class Form1
         Dim process As System.Diagnostics.Process
         Dim output As String
         Dim errors As String
+        Dim errorsTask As System.Threading.Tasks.Task(Of String)
+        Dim exitCode As Integer
 
         StatusBar1.Panels(0).Text = pass & " pass"
 
@@ -194,14 +196,17 @@ Partial Class Form1
 
         ' Output is read to the end before waiting, so the child is not left blocked writing to a
         ' redirected pipe.
+        errorsTask = process.StandardError.ReadToEndAsync()
         output = process.StandardOutput.ReadToEnd()
-        errors = process.StandardError.ReadToEnd()
+        errors = errorsTask.Result
 
         process.WaitForExit()
+        exitCode = process.ExitCode
+        process.Dispose()
 
         ' Only the exit code decides success. Standard output is discarded, and standard error is
         ' shown only on failure.
-        If process.ExitCode = 0 Then
+        If exitCode = 0 Then
             Return True
         Else
             StatusBar1.Panels(0).Text = pass & " pass failed"

@@ -130,6 +130,17 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
+    Public Sub APassThatWritesMuchToStandardErrorStillCompletes()
+        ' Each repeated declaration makes the processor print a warning.
+        Dim warnings = "<!DOCTYPE osgb:FeatureCollection [" & String.Concat(Enumerable.Repeat("<!ATTLIST osgb:FeatureCollection fid CDATA #IMPLIED>", 3000)) & "]>"
+        Using form = StartForm(warnings & Gml, "10.0", "RadioStandard")
+            Dim click = Task.Run(Sub() Host.Click(form, "btn_ok"))
+            Assert.True(click.Wait(60000))
+            Assert.Equal("Conversion complete", Status(form))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CancelDeletesTheTemporaryFileAndSavesThePositionAndFolder()
         Dim form = StartForm(Gml, "10.0", "RadioStandard")
         Dim temporary As String = CObj(form).temporaryFile
