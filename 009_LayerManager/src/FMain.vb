@@ -318,10 +318,10 @@ Public Class FMain
                 ChDir("..")
             Next
             ReDim aryDirectory(0)
-            wndList.EndUpdate()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Layer Manager")
         Finally
+            wndList.EndUpdate()
         End Try
     End Sub
 
