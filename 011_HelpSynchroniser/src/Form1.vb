@@ -73,13 +73,15 @@ Public Class Form1
 
         keyname = "Software\Classes\.MAN"
         ' The default value of .MAN names the file type whose open command holds the program path;
-        ' a missing key leaves key Nothing and the next call throws.
+        ' a missing key leaves key Nothing and helpFile stays unset.
         key = Registry.LocalMachine.OpenSubKey(keyname, False)
+        If key Is Nothing Then Exit Sub
         fileType = key.GetValue("")
         key.Close()
 
         keyname = fileType + "\shell\open\command"
         key = Registry.ClassesRoot.OpenSubKey(keyname, False)
+        If key Is Nothing Then Exit Sub
         openCommand = key.GetValue("")
         key.Close()
 

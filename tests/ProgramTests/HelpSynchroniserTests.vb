@@ -100,4 +100,16 @@ Public Class HelpSynchroniserTests
         End Using
         SeedRegistry()
     End Sub
+
+    <Fact>
+    Public Sub WithoutTheDrawingFileClassTheFormStartsSynchronizingWithNoHelpFile()
+        SeedRegistry()
+        Registry.LocalMachine.DeleteSubKeyTree("Software\Classes\.MAN")
+        Using form As New Help_Synchroniser.Form1
+            form.Show()
+            Assert.Null(form.helpFile)
+            Assert.True(DirectCast(form.Controls.Find("ToolBar1", True)(0), ToolBar).Buttons(0).Pushed)
+        End Using
+        SeedRegistry()
+    End Sub
 End Class
