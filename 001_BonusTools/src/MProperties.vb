@@ -14,16 +14,16 @@ Module MProperties
 		Dim s As Snapped
 		Dim pinit As Vector
 		Dim ret As Boolean
-		Dim st1 As String = ""
-		Dim st2 As String = ""
+		Dim sourcePrompt As String = ""
+		Dim destPrompt As String = ""
 		Dim cn As Conversation
 		Dim cline As String = ""
 		Dim ctext As String = ""
-		Dim st4 As String = ""
+		Dim answer As String = ""
 		Dim tlayname As String = ""
 		Dim tobjname As String = ""
 		Dim cmode As SelectionMode
-		Dim d1 As New matchMain
+		Dim options As New matchMain
 		Dim sLayer As Integer = 0
 		Dim srcLineStyle As String = ""
 		Dim sObject As Integer = 0
@@ -59,25 +59,25 @@ Module MProperties
 			GetSetCharStyle(ctext)
 			GetSetColourEx(salayobjValue, saRed, saGreen, saBlue, saHue)
 			If (cmode = SelectionMode.Obj) Then
-				d1.CheckBox1.Enabled = True
-				d1.CheckBox2.CheckState = CheckState.Checked
-				d1.CheckBox2.CheckState = CheckState.Unchecked
-				d1.CheckBox2.Enabled = False
-				st1 = "Select source object, Enter to change options, Esc to quit"
-				st2 = "Select destination object, Enter to change options, Esc to quit"
+				options.CheckBox1.Enabled = True
+				options.CheckBox2.CheckState = CheckState.Checked
+				options.CheckBox2.CheckState = CheckState.Unchecked
+				options.CheckBox2.Enabled = False
+				sourcePrompt = "Select source object, Enter to change options, Esc to quit"
+				destPrompt = "Select destination object, Enter to change options, Esc to quit"
 			ElseIf (cmode = SelectionMode.Prim) Then
-				d1.CheckBox1.CheckState = CheckState.Unchecked
-				d1.CheckBox1.Enabled = False
-				d1.CheckBox2.Enabled = True
-				d1.CheckBox2.CheckState = CheckState.Checked
-				st1 = "Select source primitive, Enter to change options, Esc to quit"
-				st2 = "Select destination primitive, Enter to change options, Esc to quit"
+				options.CheckBox1.CheckState = CheckState.Unchecked
+				options.CheckBox1.Enabled = False
+				options.CheckBox2.Enabled = True
+				options.CheckBox2.CheckState = CheckState.Checked
+				sourcePrompt = "Select source primitive, Enter to change options, Esc to quit"
+				destPrompt = "Select destination primitive, Enter to change options, Esc to quit"
 			End If
 
 			SetCursorFromFile((My.Application.Info.DirectoryPath & "\picker.cur"))
 			Do
 				' Per the prompts, 2 is Enter, which opens the options dialog, and 3 is Esc.
-				s = GetArg(pinit, st4, st1, Snap.SEPrimitive)
+				s = GetArg(pinit, answer, sourcePrompt, Snap.SEPrimitive)
 				If (s = Snapped.Mouse) Then
 					GetCurLayType(curlaytype)
 					' Items on Assembly layers are refused, so the loop asks again.
@@ -92,24 +92,24 @@ Module MProperties
 						' again after each destination.
 						sLayer = GetCurLayLink()
 						GetCurLayName(tlayname)
-						d1.Label1.Text = tlayname
+						options.Label1.Text = tlayname
 						sObject = GetCurObjLink()
 						GetCurObjName(tobjname)
-						d1.Label2.Text = tobjname
+						options.Label2.Text = tobjname
 						sPrim = GetCurPriLink()
 						GetSetColourEx(clayobjValue, cRed, cGreen, cBlue, cHue)
 						' 0 means ByPhase, above 0 is a preference colour index whose RGB is
 						' looked up, and -1 is explicit RGB. cHue goes in the alpha slot.
 						If (clayobjValue = 0) Then
-							d1.Label3.Text = "ByPhase"
+							options.Label3.Text = "ByPhase"
 						ElseIf (clayobjValue > 0) Then
-							d1.Label3.Text = clayobjValue.ToString
+							options.Label3.Text = clayobjValue.ToString
 							GetPrefColourEx(clayobjValue, cRed, cGreen, cBlue, cHue)
-							d1.Label3.BackColor = Color.FromArgb(cHue, cRed, cGreen, cBlue)
+							options.Label3.BackColor = Color.FromArgb(cHue, cRed, cGreen, cBlue)
 						Else
 							If (clayobjValue = -1) Then
-								d1.Label3.Text = cRed.ToString & "/" & cGreen.ToString & "/" & cBlue.ToString & "/" & cHue.ToString
-								d1.Label3.BackColor = Color.FromArgb(cHue, cRed, cGreen, cBlue)
+								options.Label3.Text = cRed.ToString & "/" & cGreen.ToString & "/" & cBlue.ToString & "/" & cHue.ToString
+								options.Label3.BackColor = Color.FromArgb(cHue, cRed, cGreen, cBlue)
 							End If
 
 						End If
@@ -117,18 +117,18 @@ Module MProperties
 						GetCurPriType(priType)
 						If (priType = "TEXT") Then
 							GetCurPriStyle(srcCharStyle)
-							d1.CheckBox5.Enabled = True
-							d1.Label5.Text = srcCharStyle
-							d1.CheckBox4.CheckState = CheckState.Unchecked
+							options.CheckBox5.Enabled = True
+							options.Label5.Text = srcCharStyle
+							options.CheckBox4.CheckState = CheckState.Unchecked
 						ElseIf (priType = "LINE") Then
 							GetCurPriStyle(srcLineStyle)
-							d1.CheckBox4.Enabled = True
-							d1.Label4.Text = srcLineStyle
-							d1.CheckBox5.CheckState = CheckState.Unchecked
+							options.CheckBox4.Enabled = True
+							options.Label4.Text = srcLineStyle
+							options.CheckBox5.CheckState = CheckState.Unchecked
 						End If
 					End If
 				ElseIf (s = Snapped.Enter) Then
-					d1.ShowDialog()
+					options.ShowDialog()
 					ret = False
 				ElseIf (s = Snapped.Escape) Then
 					SetCursorFromFile("")
@@ -141,7 +141,7 @@ Module MProperties
 			SetCursorFromFile("")
 			' Each applied pick sets ret to False, so only Esc ends this loop.
 			Do
-				s = GetArg(pinit, st4, st2, Snap.SEPrimitive)
+				s = GetArg(pinit, answer, destPrompt, Snap.SEPrimitive)
 				If (s = Snapped.Mouse) Then
 					GetCurLayType(curlaytype)
 					If (curlaytype = "Assembly") Then
@@ -185,7 +185,7 @@ Module MProperties
 						ret = False
 					End If
 				ElseIf (s = Snapped.Enter) Then
-					d1.ShowDialog()
+					options.ShowDialog()
 					ret = False
 				ElseIf (s = Snapped.Escape) Then
 					Exit Do
@@ -199,7 +199,7 @@ Module MProperties
 		Catch ex As ApiException
 			MsgBox(ex.Message, vbExclamation, "Match Properties")
 		Finally
-			d1.Dispose()
+			options.Dispose()
 			If (cn.Started = True) Then
 				SetCursorFromFile("")
 				cn.Stop()

@@ -15,11 +15,11 @@ Module MUtilities
 		' **********************************************************************************************
 
 
-		Dim d1 As String = ""
+		Dim answer As String = ""
 
 		' Asks for one point with the given prompt and snap. GetArg's string output is dropped,
 		' and the returned Snapped tells the caller whether the pick succeeded.
-		Hit = Cad.GetArg(TcvPos, d1, sPrompt, oSnap)
+		Hit = Cad.GetArg(TcvPos, answer, sPrompt, oSnap)
 
 
 	End Function ' Hit
