@@ -194,8 +194,8 @@ Partial Class Form1
         process.StartInfo.RedirectStandardError = True
         process.Start()
 
-        ' Output is read to the end before waiting, so the child is not left blocked writing to a
-        ' redirected pipe.
+        ' Standard error is read while standard output is read to the end, both before waiting, so
+        ' the child is not left blocked writing to either redirected pipe.
         errorsTask = process.StandardError.ReadToEndAsync()
         output = process.StandardOutput.ReadToEnd()
         errors = errorsTask.Result
