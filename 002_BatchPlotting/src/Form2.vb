@@ -222,8 +222,7 @@ Public Class Form2
     End Sub
 
     Private Sub BtnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCancel.Click
-        ' Cancel also rebuilds plotOptions from the current controls.
-        GetPlotOptions()
+        ' Cancel leaves plotOptions as it was; only Submit builds it from the controls.
         Me.Close()
     End Sub
 

@@ -89,14 +89,15 @@ Public Class BatchPlottingTests
     End Sub
 
     <Fact>
-    Public Sub CancelBuildsTheOptionsTextWithoutResolutionAndCloses()
+    Public Sub CancelLeavesTheOptionsTextAndScaleAsTheyWereAndCloses()
         Host.Load("set plot.colour monochrome")
         Using form = StartForm()
+            SetGlobal("plotScale", 1.0)
             Find(Of RadioButton)(form, "RadioButton3").Checked = True
             Find(Of CheckBox)(form, "ChkFillPage").Checked = True
             Host.Click(form, "BtnCancel")
-            Assert.Equal("scale=fit blackandwhite=true cutmarks=false fillpage=true", GetGlobal("plotOptions"))
-            Assert.Equal(0.0, GetGlobal("plotScale"))
+            Assert.Null(GetGlobal("plotOptions"))
+            Assert.Equal(1.0, GetGlobal("plotScale"))
             Assert.True(form.IsDisposed)
         End Using
     End Sub
