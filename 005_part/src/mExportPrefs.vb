@@ -27,8 +27,9 @@ Module mExportPrefs
         prefs.Close()
 
         ' Each Save step catches ApiException itself and logs it, so a failed section is left out
-        ' while the export carries on. The "Exported" line below is written either way, so it does
-        ' not prove the section reached the file. Other exceptions propagate and end the export.
+        ' (or cut short where it failed) while the export carries on. The "Exported" line below is
+        ' written either way, so it does not prove the section reached the file. Other exceptions
+        ' propagate and end the export.
         SaveGeneral()
         ' The log is reopened after each step, not held open, for the same sharing reason: every
         ' Save step also opens logFile for appending.
@@ -494,12 +495,13 @@ Module mExportPrefs
         Dim logs As StreamWriter = File.AppendText(logFile)
         Dim backgroundCol As String = ""
         Dim selectCol As String = ""
+        Dim prefs As StreamWriter = Nothing
 
         Dim ac As New Dravarel.MGDS.Conversation
         Try
 
             ac.Start()
-            Dim prefs As StreamWriter = File.AppendText(PrefsFile)
+            prefs = File.AppendText(PrefsFile)
             prefs.WriteLine()
             prefs.WriteLine("[Colours]")
             For index = 1 To 256
@@ -524,6 +526,7 @@ Module mExportPrefs
             logs.Flush()
             logs.Close()
         Catch ex As Dravarel.MGDS.ApiException
+            If prefs IsNot Nothing Then prefs.Close()
             logs.WriteLine(ex.ApiFunction & " - " & ex.Message)
             logs.Flush()
             logs.Close()
@@ -871,6 +874,7 @@ Module mExportPrefs
             logs.Flush()
             logs.Close()
         Catch ex As Dravarel.MGDS.ApiException
+            prefs.Close()
             logs.WriteLine(ex.ApiFunction & " - " & ex.Message)
             logs.Flush()
             logs.Close()
