@@ -968,7 +968,8 @@ Module IMPORT
                         l = LTrim(sr.ReadLine)
                         Cad.AttVal("R" & rs, l)
                     ElseIf InStr(1, l, "212") = 1 Then
-                        val_ = InStr(l, "0")
+                        ' The tag holds no "0", so the name follows the first "0" after it.
+                        val_ = Len("212")
                         val_ = InStr(val_ + 1, l, "0")
                         rs = RTrim(Mid(l, val_ + 1))
                         Try

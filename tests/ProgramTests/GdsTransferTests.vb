@@ -15,7 +15,7 @@ Public Class GdsTransferTests
         {"PLAN1.bif", "layer 1 PLAN1|object 1 Wall|attr R*BIFReferenceID 11|prim 1 LINE SOLID 1|pt 0 0 0 0|pt 20 0 0 0|" &
                       "object 2 Door|hook 5 0 0|attr R*BIFReferenceID 12|prim 1 LINE SOLID 2|pt 5 0 0 0|" &
                       "object 3 Door|hook 12 0 0|attr R*BIFReferenceID 13|prim 1 LINE SOLID 2|pt 12 0 0 0"},
-        {"PLAN1.cif", "410|  DOORS|0 0 0 0|   #MEMBER 12|   #MEMBER 13|2100Count|  2|21200Notes|220|  Two doors|220|  900 wide"},
+        {"PLAN1.cif", "410|  DOORS|0 0 0 0|   #MEMBER 12|   #MEMBER 13|2100Count|  2|2120Notes|220|  Two doors|220|  900 wide"},
         {"PLAN2.aif", "layer 1 PLAN2|object 1 Label|prim 1 TEXT STD 3|pt 2 12 0 0|text Ground floor"},
         {"GROUND.wdf", "window Ground floor|extent 0 -5 25 15|phase PLAN1 plan1.fgb|status Editable|pen 3|" &
                        "phase PLAN2 plan2.fgb|lstyle DASHED|exclude NOTE*|include *"},
